@@ -7,7 +7,7 @@ Public Class LanveRelResult
     Public Message As String = ""
     Sub New()
     End Sub
-    Sub New(stat As Boolean, mes As String)
+    Sub New(stat As Boolean, Optional mes As String = "")
         Status = stat
         Message = mes
     End Sub

@@ -1031,14 +1031,14 @@ Public Class LanveRel
     ''' user is updated on the server.
     ''' </summary>
     Private Sub mnuLicenseLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenseLoad.Click
-        If user.ID < 0 Then
+        If Helper.user.ID < 0 Then
             logon()
         End If
-        If user.ID < 0 Then
+        If Helper.user.ID < 0 Then
             Return
         End If
 
-        If Web.getUser(user.Email, user).Status = False Then
+        If Web.getUser(Helper.user.Email, Helper.user).Status = False Then
             Return
         End If
 
@@ -1048,8 +1048,8 @@ Public Class LanveRel
         End If
         toggleMenuItems()
         hideFields(newLicense)
-        user.EmailConfirmed = "Y"
-        Web.executeFunction(Web.EnumWebFunctions.UPDATE_USER, New LicenseBase, user).displayMessage()
+        Helper.user.EmailConfirmed = "Y"
+        Web.executeFunction(Web.EnumWebFunctions.UPDATE_USER, New LicenseBase, Helper.user).displayMessage()
     End Sub
 
     Private Sub mnuLicenseView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenseView.Click
@@ -1123,8 +1123,8 @@ Public Class LanveRel
         If frm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK And u.isStudent Then
             If MsgBox("Do you want to buy license now? You can also do it later by using menu option File->License->Buy/Renew.", MsgBoxStyle.YesNo, "Predictioneers's Game Info") = MsgBoxResult.Yes Then
                 ' Loads user and group from the server before DoPayment reads group.SecurityCode.
-                Web.getUser(frm.user.Email, user)
-                Web.getGroup(frm.group.SecurityCode, group)
+                Web.getUser(frm.user.Email, Helper.user)
+                Web.getGroup(frm.group.SecurityCode, Helper.group)
                 DoPayment()
             End If
         End If
@@ -1316,14 +1316,14 @@ Public Class LanveRel
             Return
         End If
 
-        If user.ID < 0 Then
+        If Helper.user.ID < 0 Then
             logon()
         End If
-        If user.ID < 0 Then
+        If Helper.user.ID < 0 Then
             Return
         End If
         Me.Cursor = Cursors.WaitCursor
-        Dim gid As Integer = user.ID
+        Dim gid As Integer = Helper.user.ID
         Dim ld As LicenseBase = New LicenseBase
         ld.readFromRegistry()
         Dim response As LanveRelResult = Web.validateLicenseOnServer(ld)
@@ -1364,7 +1364,7 @@ Public Class LanveRel
     ''' </summary>
     Public Function changePasswordOrEmail(ByVal workflowType As EnumWorkflowType) As Boolean
         Dim success As Boolean = False
-        If Not user.isLoggedOn Then
+        If Not Helper.user.isLoggedOn Then
             If Not logon() Then
                 Return success
             End If
@@ -1383,18 +1383,18 @@ Public Class LanveRel
         Dim response As LanveRelResult
         ' Refreshes user from the server so the update sends current data with only the email or
         ' password replaced.
-        response = Web.getUser(user.Email, user)
+        response = Web.getUser(Helper.user.Email, Helper.user)
         response.displayMessage()
         If Not response.Status Then
             Return response.Status
         End If
 
         If workflowType = EnumWorkflowType.CHANGE_EMAIL Then
-            user.Email = data1
+            Helper.user.Email = data1
         ElseIf workflowType = EnumWorkflowType.CHANGE_PASSWORD Then
-            user.Password = data1
+            Helper.user.Password = data1
         End If
-        response = Web.executeFunction(Web.EnumWebFunctions.UPDATE_USER, New LicenseBase, user)
+        response = Web.executeFunction(Web.EnumWebFunctions.UPDATE_USER, New LicenseBase, Helper.user)
         response.displayMessage()
         Return response.Status
     End Function
@@ -1441,13 +1441,13 @@ Public Class LanveRel
     ''' </summary>
     Public Function DoPayment() As Boolean
         Dim success As Boolean = False
-        If Not user.isLoggedOn Then
+        If Not Helper.user.isLoggedOn Then
             If Not logon() Then
                 Return success
             End If
         End If
         Dim SecurityCode As String = ""
-        If Not user Is Nothing AndAlso user.isProfessional Then
+        If Not Helper.user Is Nothing AndAlso Helper.user.isProfessional Then
             SecurityCode = PROFESSIONALSTRING
         Else
 
@@ -1462,14 +1462,14 @@ Public Class LanveRel
                 End If
 
             ElseIf currentFlow = EnumWorkflowType.REGISTER Then
-                SecurityCode = group.SecurityCode
+                SecurityCode = Helper.group.SecurityCode
             End If
         End If
 
         'check that payment is done from the same machine the user registered
         Dim machine As New MachineBase
         Dim response As Web.LanveRelResponseGetMachines
-        Dim request As Web.LanveRelRequestGetMachines = New Web.LanveRelRequestGetMachines(Web.EnumWebRequestAction.GET_MACHINES.ToString, user.Email, "ALL")
+        Dim request As Web.LanveRelRequestGetMachines = New Web.LanveRelRequestGetMachines(Web.EnumWebRequestAction.GET_MACHINES.ToString, Helper.user.Email, "ALL")
         response = New Web.LanveRelResponseGetMachines
         Web.SendRequest(request, response)
         response.Result.displayMessage()
@@ -1495,7 +1495,7 @@ Public Class LanveRel
         Dim info As New LanveRelResult(True, "Thank you! You will now be directed to the Payment Page!")
         info.displayMessage()
         Dim proc As New Process
-        proc.StartInfo.FileName = Web.LicenseServer & "/CheckOut?Email=" & user.Email & "&SecurityCode=" & SecurityCode & "&MachineID=" & machine.MachineID
+        proc.StartInfo.FileName = Web.LicenseServer & "/CheckOut?Email=" & Helper.user.Email & "&SecurityCode=" & SecurityCode & "&MachineID=" & machine.MachineID
         proc.Start()
         ' True only means the checkout page was launched; completion of the payment is not tracked
         ' here.

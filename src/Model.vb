@@ -8,6 +8,15 @@ Imports System.Text.RegularExpressions
 ''' ends.
 ''' </summary>
 Public Class Model
+    ''' <summary>
+    ''' ProjectData.fixedPositionOption: which of the players' data may move for actors without a
+    ''' fixed position. process lets positions move for 0 or 2 and flexibility for 1 or 2.
+    ''' </summary>
+    Public Enum FixType
+        FIXTYPE_POSITION = 0
+        FIXTYPE_FLEXIBILITY = 1
+        FIXTYPE_BOTH = 2
+    End Enum
 
     Private nm1 As Integer
     Private size As Integer

@@ -32,7 +32,7 @@ Public NotInheritable Class Reporter
     Public Sub WriteLine(ByVal line As String)
         oWrite.WriteLine(line)
     End Sub
-    Public Sub WriteArray(ByVal title As String, ByRef array As Double(,), ByRef rowNames As String(), ByRef colNames As String(), Optional ByVal NA As Double = Double.MinValue, Optional ByVal textForNaN As String = "None")
+    Public Sub WriteArray(ByVal title As String, ByRef array As Double(,), Optional ByRef rowNames As String() = Nothing, Optional ByRef colNames As String() = Nothing, Optional ByVal NA As Double = Double.MinValue, Optional ByVal textForNaN As String = "None")
         If (title IsNot Nothing) AndAlso title.Length > 0 Then
             oWrite.WriteLine(title)
         End If
@@ -79,7 +79,7 @@ Public NotInheritable Class Reporter
             oWrite.Flush()
         Next
     End Sub
-    Public Sub WriteArray(ByVal title As String, ByRef array As Integer(,), ByRef rowNames As String(), ByRef colNames As String(), Optional ByVal NA As Integer = Integer.MinValue)
+    Public Sub WriteArray(ByVal title As String, ByRef array As Integer(,), Optional ByRef rowNames As String() = Nothing, Optional ByRef colNames As String() = Nothing, Optional ByVal NA As Integer = Integer.MinValue)
         If (title IsNot Nothing) AndAlso title.Length > 0 Then
             oWrite.WriteLine(title)
         End If
@@ -116,7 +116,7 @@ Public NotInheritable Class Reporter
     End Sub
     '
     '
-    Public Sub WriteArray(ByVal title As String, ByRef array As Double(), ByRef rowNames As String(), ByRef colNames As String())
+    Public Sub WriteArray(ByVal title As String, ByRef array As Double(), Optional ByRef rowNames As String() = Nothing, Optional ByRef colNames As String() = Nothing)
         If (title IsNot Nothing) AndAlso title.Length > 0 Then
             oWrite.WriteLine(title)
         End If
@@ -145,7 +145,7 @@ Public NotInheritable Class Reporter
         Next
     End Sub
     '
-    Public Sub WriteArray(ByVal title As String, ByRef array As Integer(), ByRef rowNames As String(), ByRef colNames As String())
+    Public Sub WriteArray(ByVal title As String, ByRef array As Integer(), Optional ByRef rowNames As String() = Nothing, Optional ByRef colNames As String() = Nothing)
         If (title IsNot Nothing) AndAlso title.Length > 0 Then
             oWrite.WriteLine(title)
         End If
@@ -172,7 +172,7 @@ Public NotInheritable Class Reporter
         oWrite.Flush()
     End Sub
     '
-    Public Sub WriteArray(ByVal title As String, ByRef array As String(), ByRef rowNames As String(), ByRef colNames As String())
+    Public Sub WriteArray(ByVal title As String, ByRef array As String(), Optional ByRef rowNames As String() = Nothing, Optional ByRef colNames As String() = Nothing)
         If (title IsNot Nothing) AndAlso title.Length > 0 Then
             oWrite.WriteLine(title)
         End If
@@ -196,7 +196,7 @@ Public NotInheritable Class Reporter
         oWrite.Flush()
     End Sub
     '
-    Public Sub WriteArray(ByVal title As String, ByRef array As String(,), ByRef rowNames As String(), ByRef colNames As String())
+    Public Sub WriteArray(ByVal title As String, ByRef array As String(,), Optional ByRef rowNames As String() = Nothing, Optional ByRef colNames As String() = Nothing)
         If (title IsNot Nothing) AndAlso title.Length > 0 Then
             oWrite.WriteLine(title)
         End If

@@ -59,11 +59,11 @@ Public Class frmNewSingleEntry
         Dim returnOK As Boolean = False ' assume failure
         If validateLanveRel() Then
             Dim res As LanveRelResult
-            res = getGroup(var1, group)
+            res = getGroup(var1, Helper.group)
             ' When Status is false, the result's Message is shown instead of checking the course.
             If res.Status Then
                 ' A lookup that succeeds with an ID of zero or less means no course has this code.
-                If group.ID > 0 Then
+                If Helper.group.ID > 0 Then
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                     returnOK = True
                     Me.Close()
