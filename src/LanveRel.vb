@@ -1007,7 +1007,7 @@ Public Class LanveRel
     End Sub
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        ProjectData.testRepeatableRandomNumbers = MenuItem4.Checked
+        ProjectData.testRepeatableRandomNumbers = True
 
     End Sub
 

@@ -327,8 +327,8 @@ Public Class Model
             ' analysis of coalition membership
             Dim coalitionAssessment(nRoundsM1, 5) As Double
             Dim coalitionMembership(nm1, nRoundsM1) As String
-            ' Filled with the list separator before the network step writes into it.
-            MathUtility.Fill(listSeparator, coalitionMembership)
+            ' Filled with empty strings: the network step writes a name only into an empty cell.
+            MathUtility.Fill("", coalitionMembership)
 
             ' round by round forecasts
             Dim forecast(7, nRoundsM1) As Double

@@ -1,29 +1,71 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Lets a test run the program's forms without a person: every message box the code opens is
-''' recorded and closed by a timer on the forms' own thread, so no test blocks on one.
+''' Lets a test run the program's forms without a person: a timer on the forms' own thread records
+''' and answers every message box and file or folder dialog the code opens, so no test blocks.
 ''' </summary>
 Public Class FormDriver
     Implements IDisposable
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>What the next message box is answered with.</summary>
+    Public MessageAnswer As DialogResult = DialogResult.Yes
+    ''' <summary>The path the next file or folder dialog is answered with; Nothing cancels it.</summary>
+    Public DialogAnswer As String = Nothing
     Private ReadOnly timer As New Timer With {.Interval = 50}
+    Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance
 
     Public Sub New()
-        AddHandler timer.Tick, AddressOf CloseMessageBoxes
+        AddHandler timer.Tick, AddressOf AnswerDialogs
         timer.Start()
     End Sub
 
-    Private Sub CloseMessageBoxes(sender As Object, e As EventArgs)
+    Private Sub AnswerDialogs(sender As Object, e As EventArgs)
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
             If form.GetType().Name.Contains("MessageBox") Then
-                Dim text = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                Messages.Add(If(text Is Nothing, form.Text, CStr(text.GetValue(form))))
-                form.DialogResult = DialogResult.Yes
-                form.Close()
+                Messages.Add(CStr(form.GetType().GetField("msgbox_text", Hidden).GetValue(form)))
+                form.DialogResult = MessageAnswer
+            ElseIf form.GetType().Name = "DialogForm" Then
+                Dim dialog = form.GetType().GetField("owner", Hidden).GetValue(form)
+                If TypeOf dialog Is FolderBrowserDialog Then
+                    DirectCast(dialog, FolderBrowserDialog).SelectedPath = DialogAnswer
+                ElseIf TypeOf dialog Is FileDialog Then
+                    DirectCast(dialog, FileDialog).FileName = DialogAnswer
+                End If
+                form.DialogResult = If(DialogAnswer Is Nothing, DialogResult.Cancel, DialogResult.OK)
             End If
         Next
     End Sub
+
+    ''' <summary>
+    ''' Opens the main window as the start does; its no-licence message is answered.
+    ''' </summary>
+    Public Function OpenMainForm() As LanveRel
+        Dim main As New LanveRel
+        main.Show()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' Calls one of an object's private steps, as its own handlers do.
+    ''' </summary>
+    Public Shared Function Invoke(target As Object, method As String, ParamArray args As Object()) As Object
+        Return target.GetType().GetMethod(method, Hidden).Invoke(target, args)
+    End Function
+
+    ''' <summary>
+    ''' The steps of LanveRel.mnuRun_Click that follow License.validationFlow, which refuses here.
+    ''' </summary>
+    Public Shared Function RunBehindLicenceCheck(main As LanveRel) As Boolean
+        Invoke(main, "DisableResults")
+        Invoke(main, "PopulateProjectFromControls")
+        If Not Invoke(main, "ValidateUserEntries") Then Return False
+        ProjectData.getInstance().CreateFileNames(".txt")
+        Dim model As New Model
+        If Not model.init(main) Then Return False
+        model.process()
+        Invoke(main, "EnableResults")
+        Return True
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Dispose()

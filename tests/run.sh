@@ -5,7 +5,7 @@ cd "$(dirname "$0")"
 dotnet build ZalviTor.Tests.vbproj -nologo -v q
 runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe)
 status=0
-MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" bin/Debug/net48/ZalviTor.Tests.dll -xml bin/results.xml || status=$?
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug "$runner" bin/Debug/net48/ZalviTor.Tests.dll -xml bin/results.xml || status=$?
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
 a = ET.parse("bin/results.xml").getroot().find("assembly")
