@@ -397,11 +397,12 @@ Public Class Web
     Public Shared RegistryKey As String = My.Settings.RegistryKey
     Public Shared LicenseServer As String = My.Settings.LicenseServer
     Public Shared HelpServer As String = My.Settings.HelpServer
+    Public Shared ConnectionCheckHost As String = My.Settings.ConnectionCheckHost
     Public Shared encryptionOn As Boolean = True
     Public Shared Timeout As Integer = 15000 ' milliseconds
     Public Shared Function checkConnection() As Boolean
         Try
-            My.Computer.Network.Ping("www.Google.com")
+            My.Computer.Network.Ping(ConnectionCheckHost)
             Return True
         Catch ex As Exception
             Return False

@@ -11,6 +11,9 @@ Public Class FormDriver
     Public MessageAnswer As DialogResult = DialogResult.Yes
     ''' <summary>The path the next file or folder dialog is answered with; Nothing cancels it.</summary>
     Public DialogAnswer As String = Nothing
+    ''' <summary>What the test does with a dialog of the program's own when it opens, by type.</summary>
+    Public ReadOnly OnForm As New Dictionary(Of Type, Action(Of Form))
+    Private ReadOnly handled As New HashSet(Of Form)
     Private ReadOnly timer As New Timer With {.Interval = 50}
     Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance
 
@@ -32,6 +35,8 @@ Public Class FormDriver
                     DirectCast(dialog, FileDialog).FileName = DialogAnswer
                 End If
                 form.DialogResult = If(DialogAnswer Is Nothing, DialogResult.Cancel, DialogResult.OK)
+            ElseIf OnForm.ContainsKey(form.GetType()) AndAlso form.Visible AndAlso handled.Add(form) Then
+                OnForm(form.GetType())(form)
             End If
         Next
     End Sub

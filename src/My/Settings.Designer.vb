@@ -77,6 +77,18 @@ Namespace My
             End Set
         End Property
         
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("www.Google.com")>  _
+        Public Property ConnectionCheckHost() As String
+            Get
+                Return CType(Me("ConnectionCheckHost"),String)
+            End Get
+            Set
+                Me("ConnectionCheckHost") = value
+            End Set
+        End Property
+        
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("LanveRel")>  _

@@ -1,0 +1,124 @@
+''' <summary>
+''' The licence and account jobs run from their menus against the licence server stand-in, which
+''' refuses everything; and the help pages.
+''' </summary>
+Public Class LicenceJobTests
+    Implements IClassFixture(Of LicenceServerFixture), IDisposable
+    Private ReadOnly server As LicenceServerFixture
+    Private ReadOnly driver As New FormDriver
+    Private ReadOnly main As LanveRel
+
+    Public Sub New(server As LicenceServerFixture)
+        Me.server = server
+        Helper.user = New User
+        main = driver.OpenMainForm()
+        driver.Messages.Clear()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        main.Close()
+        driver.Dispose()
+    End Sub
+
+    ''' <summary>Fills frmLogon, presses Logon, keeps the error shown and cancels the dialog.</summary>
+    Private Function LogonWith(email As String, password As String) As List(Of String)
+        Dim shown As New List(Of String)
+        driver.OnForm(GetType(frmLogon)) = Sub(f)
+                                               Dim logon = DirectCast(f, frmLogon)
+                                               logon.txtEmail.Text = email
+                                               logon.txtPassword.Text = password
+                                               logon.btnLogon.PerformClick()
+                                               shown.Add(logon.lblErrorText.Text)
+                                               logon.DialogResult = DialogResult.Cancel
+                                           End Sub
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub ViewSaysThereIsNoLicence()
+        FormDriver.Invoke(main, "mnuLicenseView_Click", main.mnuLicenseView, EventArgs.Empty)
+        Assert.StartsWith("This computer does not have a license.", driver.Messages.Single())
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheRecordToTheChosenFolder()
+        Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        driver.DialogAnswer = folder
+        FormDriver.Invoke(main, "mnuLicenseExport_Click", main.mnuLicenseExport, EventArgs.Empty)
+        Assert.True(File.Exists(Path.Combine(folder, "PG.txt")))
+        Assert.Contains(driver.Messages, Function(m) m.StartsWith("Exported license file is: "))
+        Directory.Delete(folder, True)
+    End Sub
+
+    <Fact>
+    Public Sub LogonShowsTheServersRefusal()
+        Dim shown = LogonWith("someone@example.com", "secret")
+        main.mnuFileLogon.PerformClick()
+        Assert.Equal("The licence server stand-in refuses GET_USER." & vbCrLf & "Logon failed.Please validate Email.", shown.Single().Replace(vbLf, vbCrLf).Replace(vbCr & vbCr, vbCr))
+    End Sub
+
+    <Fact>
+    Public Sub LogonChecksItsInputFirst()
+        Dim shown = LogonWith("not an email", "")
+        main.mnuFileLogon.PerformClick()
+        Assert.Contains("Email is not valid", shown.Single())
+        Assert.Contains("Password is reqired", shown.Single())
+    End Sub
+
+    <Fact>
+    Public Sub MenusBehindTheLogonStopAtItsRefusal()
+        For Each handler In {"nmuLicenseValidate_Click", "mnuLicenseLoad_Click", "mnuLicenseBuy_Click", "mnuFileChangePassword_Click", "mnuChangeEmail_Click"}
+            Dim shown = LogonWith("someone@example.com", "secret")
+            FormDriver.Invoke(main, handler, Nothing, EventArgs.Empty)
+            Assert.Contains("refuses GET_USER", shown.Single())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub GetFromServerShowsTheServersRefusal()
+        Dim shown As String = Nothing
+        driver.OnForm(GetType(frmGetLicense)) = Sub(f)
+                                                    Dim form = DirectCast(f, frmGetLicense)
+                                                    form.txtEmail.Text = "someone@example.com"
+                                                    form.txtPassword.Text = "secret"
+                                                    form.btnNext.PerformClick()
+                                                    shown = form.lblErrorText.Text
+                                                    form.DialogResult = DialogResult.Cancel
+                                                End Sub
+        main.mnuGetFromServer.PerformClick()
+        Assert.Equal("The licence server stand-in refuses GET_USER.", shown)
+    End Sub
+
+    <Fact>
+    Public Sub RegisterShowsTheServersRefusalAtTheEmailStep()
+        Dim shown As String = Nothing
+        driver.OnForm(GetType(frmRegistration)) = Sub(f)
+                                                      Dim form = DirectCast(f, frmRegistration)
+                                                      form.txtEmail.Text = "someone@example.com"
+                                                      form.txtConfirmEmail.Text = "someone@example.com"
+                                                      form.cbRegistrationType.SelectedIndex = 1
+                                                      form.btnNext.PerformClick()
+                                                      shown = form.lblErrorText.Text
+                                                      form.DialogResult = DialogResult.Cancel
+                                                  End Sub
+        main.mnuRegister.PerformClick()
+        Assert.Equal("The licence server stand-in refuses GET_USER.", shown)
+    End Sub
+
+    <Fact>
+    Public Sub DownloadsNeedALicenceLevel()
+        For Each handler In {"mnuUserGuideViewOnWeb_Click", "mnuUserGuideDownload_Click", "mnuToolsDownloadSampleTestData_Click"}
+            FormDriver.Invoke(main, handler, Nothing, EventArgs.Empty)
+            Assert.Equal("You are not licensed to download this product.", driver.Messages.Last())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TheEulaDialogShowsTheServersPage()
+        Using eula As New frmEULA
+            eula.Show()
+            Assert.Contains("Placeholder text served by the licence server stand-in.", eula.txtEULA.Text)
+        End Using
+    End Sub
+End Class
