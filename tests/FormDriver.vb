@@ -29,14 +29,19 @@ Public Class FormDriver
                 form.DialogResult = MessageAnswer
             ElseIf form.GetType().Name = "DialogForm" Then
                 Dim dialog = form.GetType().GetField("owner", Hidden).GetValue(form)
-                If TypeOf dialog Is FolderBrowserDialog Then
+                If DialogAnswer Is Nothing Then
+                    form.DialogResult = DialogResult.Cancel
+                ElseIf TypeOf dialog Is FolderBrowserDialog Then
                     DirectCast(dialog, FolderBrowserDialog).SelectedPath = DialogAnswer
-                ElseIf TypeOf dialog Is FileDialog Then
-                    DirectCast(dialog, FileDialog).FileName = DialogAnswer
+                    form.DialogResult = DialogResult.OK
+                Else
+                    ' A file dialog is answered as a person does: the name typed, then Open or Save.
+                    GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog).Text = DialogAnswer
+                    DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
                 End If
-                form.DialogResult = If(DialogAnswer Is Nothing, DialogResult.Cancel, DialogResult.OK)
             ElseIf OnForm.ContainsKey(form.GetType()) AndAlso form.Visible AndAlso handled.Add(form) Then
-                OnForm(form.GetType())(form)
+                Dim act = OnForm(form.GetType())
+                form.BeginInvoke(Sub() act(form))
             End If
         Next
     End Sub

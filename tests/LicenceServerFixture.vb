@@ -22,5 +22,8 @@ Public Class LicenceServerFixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Kill()
+        Web.LicenseServer = My.Settings.LicenseServer
+        Web.HelpServer = My.Settings.HelpServer
+        Web.ConnectionCheckHost = My.Settings.ConnectionCheckHost
     End Sub
 End Class

@@ -1,0 +1,83 @@
+''' <summary>
+''' The admin screens, opened as LanveRel's Admin menu handlers open them (the menu itself shows only
+''' for an admin licence), against the licence server stand-in; and Export to Excel.
+''' </summary>
+Public Class AdminTests
+    Implements IClassFixture(Of LicenceServerFixture), IDisposable
+    Private ReadOnly driver As New FormDriver
+    Private ReadOnly main As LanveRel
+
+    Public Sub New(server As LicenceServerFixture)
+        main = driver.OpenMainForm()
+        main.license = New License With {.AccessLevel = Helper.EnumAccessLevel.ADMIN}
+        driver.Messages.Clear()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        main.Close()
+        driver.Dispose()
+    End Sub
+
+    ''' <summary>Opens a screen from its menu handler, runs the test's steps in it and closes it.</summary>
+    Private Sub OpenScreen(handler As String, screen As Type, steps As Action(Of Form))
+        driver.OnForm(screen) = Sub(f)
+                                    steps(f)
+                                    f.Close()
+                                End Sub
+        FormDriver.Invoke(main, handler, Nothing, EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub EachScreenSendsItsRequestAndShowsTheAnswer()
+        Dim screens = {Tuple.Create("mnuAdminViewGroups_Click", GetType(frmAdminGroups), "GET_GROUPS"),
+                       Tuple.Create("mnuAdminViewUsers_Click", GetType(frmAdminUsers), "GET_USERS"),
+                       Tuple.Create("mnuAdminViewMachines_Click", GetType(frmAdminMachines), "GET_MACHINES"),
+                       Tuple.Create("mnuAdminViewInvoices_Click", GetType(frmAdminInvoices), "GET_INVOICES"),
+                       Tuple.Create("mnuAdmiReporting_Click", GetType(frmAdminReporting), "GET_REPORTS")}
+        For Each screen In screens
+            Dim filters As Integer = 0
+            OpenScreen(screen.Item1, screen.Item2, Sub(f)
+                                                       filters = f.Controls.Find("cbStatus", True).Concat(f.Controls.Find("cbInvoiceStatus", True)).Concat(f.Controls.Find("cbPeriod", True)).Sum(Function(c) DirectCast(c, ComboBox).Items.Count)
+                                                       DirectCast(f.Controls.Find("btnRefresh", True).Single(), Button).PerformClick()
+                                                   End Sub)
+            Assert.Contains(driver.Messages, Function(m) m = "The licence server stand-in refuses " & screen.Item3 & ".")
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub InvoicesRefuseADateNotInIsoForm()
+        OpenScreen("mnuAdminViewInvoices_Click", GetType(frmAdminInvoices), Sub(f)
+                                                                                  Dim invoices = DirectCast(f, frmAdminInvoices)
+                                                                                  invoices.txtFromDate.Text = "2026-1-5"
+                                                                                  invoices.btnRefresh.PerformClick()
+                                                                              End Sub)
+        Assert.Equal({"Date From is in a wrong format."}, driver.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub LicenseAnalyzerSaysWhenAKeyCannotBeDecrypted()
+        OpenScreen("mnuAdminLicenseAnalyzer_Click", GetType(frmAdminLicenseAnalyzer), Sub(f)
+                                                                                           Dim analyzer = DirectCast(f, frmAdminLicenseAnalyzer)
+                                                                                           analyzer.txtEncryptedKey.Text = "not a key"
+                                                                                           FormDriver.Invoke(analyzer, "txtEncryptedKey_Leave", analyzer.txtEncryptedKey, EventArgs.Empty)
+                                                                                       End Sub)
+        Assert.StartsWith("Cannot decrypt the key", driver.Messages.Single())
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheGridsHeaderAndCells()
+        Dim file = Path.GetTempFileName()
+        Using grid As New DataGridView
+            grid.Columns.Add("Email", "Email")
+            grid.Columns.Add("Status", "Status")
+            grid.AllowUserToAddRows = False
+            grid.Rows.Add("a@example.com", "ACTIVE")
+            grid.Rows.Add("b@example.com", "BLOCKED")
+            driver.DialogAnswer = file
+            Helper.toExcell(grid)
+        End Using
+        Assert.Equal({"Email" & vbTab & "Status", "a@example.com" & vbTab & "ACTIVE", "b@example.com" & vbTab & "BLOCKED"}, IO.File.ReadAllLines(file))
+        Assert.Equal("Grid View was exported to file " & file, driver.Messages.Single())
+        IO.File.Delete(file)
+    End Sub
+End Class
