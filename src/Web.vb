@@ -73,7 +73,7 @@ Public Class Web
         Inherits LanveRelRequestBase
         Public User As User
         Public Group As Group
-        Public Machine As MachineBase ' Studenst or Professional may not have group and do not have machine
+        Public Machine As MachineBase.Machine ' Studenst or Professional may not have group and do not have machine
         Public Sub New()
             MyBase.New()
         End Sub

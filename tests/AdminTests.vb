@@ -80,4 +80,12 @@ Public Class AdminTests
         Assert.Equal("Grid View was exported to file " & file, driver.Messages.Single())
         IO.File.Delete(file)
     End Sub
+    <Fact>
+    Public Sub ReportingEmailsAndTesterShowsTheEula()
+        OpenScreen("mnuAdmiReporting_Click", GetType(frmAdminReporting), Sub(f) DirectCast(f, frmAdminReporting).btnEmailToMe.PerformClick())
+        Assert.Equal("Failed to send email." & vbCrLf & "The licence server stand-in refuses EXECUTE_FUNCTION.", driver.Messages.Last())
+        Dim eula As String = Nothing
+        OpenScreen("MenuItem2_Click", GetType(frmEULA), Sub(f) eula = DirectCast(f, frmEULA).txtEULA.Text)
+        Assert.Contains("End User License Agreement", eula)
+    End Sub
 End Class
