@@ -88,4 +88,23 @@ Public Class AdminTests
         OpenScreen("MenuItem2_Click", GetType(frmEULA), Sub(f) eula = DirectCast(f, frmEULA).txtEULA.Text)
         Assert.Contains("End User License Agreement", eula)
     End Sub
+    <Fact>
+    Public Sub LicenseAnalyzerSavesItsFieldsToLicenseTxt()
+        ' The designer keeps Save to File hidden, so its handler is run as the button would run it.
+        Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        driver.DialogAnswer = folder
+        OpenScreen("mnuAdminLicenseAnalyzer_Click", GetType(frmAdminLicenseAnalyzer), Sub(f)
+                                                                                           Dim analyzer = DirectCast(f, frmAdminLicenseAnalyzer)
+                                                                                           analyzer.txtLicenseID.Text = "17"
+                                                                                           analyzer.cbAccessLevel.SelectedItem = "NONE"
+                                                                                           analyzer.txtProcessorID.Text = "TEST"
+                                                                                           analyzer.DateTimePicker1.Value = New Date(2026, 1, 31)
+                                                                                           analyzer.txtMaxLocalRuns.Text = "0"
+                                                                                           analyzer.txtCurrentLocalRuns.Text = "0"
+                                                                                           FormDriver.Invoke(analyzer, "btnSaveToFile_Click", analyzer.btnSaveToFile, EventArgs.Empty)
+                                                                                       End Sub)
+        Assert.Equal("17,NONE,TEST,2026-01-31,0,0", File.ReadAllText(Path.Combine(folder, "License.txt")))
+        Directory.Delete(folder, True)
+    End Sub
 End Class
