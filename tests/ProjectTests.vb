@@ -117,6 +117,7 @@ Public Class ProjectTests
         main.txtPositionMagnitude.Text = "30"
         main.MenuItem4.PerformClick()
         main.mnuToolsCreateDebugOutput.PerformClick()
+        main.mnuToolsFullShochedRunsReport.PerformClick()
         Dim shocks As New List(Of String())
         For i = 1 To 2
             Assert.True(FormDriver.RunBehindLicenceCheck(main), String.Join("|", driver.Messages))
@@ -130,6 +131,7 @@ Public Class ProjectTests
         Assert.True(main.btnFileFive.Visible)
         Assert.True(main.btnFileDebug.Visible)
         Assert.Contains("Sum=", IO.File.ReadAllText(Path.Combine(folder, "players_output_Debug.csv")))
+        Assert.Contains("--------- Shocked Run pass 3---", IO.File.ReadAllText(Path.Combine(folder, "players_output_1.csv")))
     End Sub
 
     <Fact>
