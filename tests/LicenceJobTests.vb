@@ -121,4 +121,22 @@ Public Class LicenceJobTests
             Assert.Contains("Placeholder text served by the licence server stand-in.", eula.txtEULA.Text)
         End Using
     End Sub
+    <Fact>
+    Public Sub AboutOpens()
+        main.mnuHelpAboutPredictioneersGame.PerformClick()
+        Dim about = Application.OpenForms.OfType(Of frmAbout).Last()
+        Assert.Same(main, about.Owner)
+        Assert.True(about.btnOK.Visible)
+        about.Close()
+    End Sub
+
+    <Fact>
+    Public Sub InputByUserChecksThePastedKey()
+        driver.OnForm(GetType(frmLicenseLoadFromUser)) = Sub(f)
+                                                             DirectCast(f, frmLicenseLoadFromUser).txtLicense.Text = "not a licence key"
+                                                             DirectCast(f, frmLicenseLoadFromUser).btnOK.PerformClick()
+                                                         End Sub
+        Assert.False(New License().loadFlow())
+        Assert.Equal("Entry is not a valid license.", driver.Messages.Last())
+    End Sub
 End Class
