@@ -12,71 +12,30 @@ Public Class MathUtility
     Private Shared generator As New Random()
 
     Public Shared Function Sum(ByVal vector As Double()) As Double
-        Dim total As Double = 0
-        For Each value As Double In vector
-            total += value
-        Next
-        Return total
+        Return vector.Sum()
     End Function
     Public Shared Function Sum(ByVal vector As Integer()) As Integer
-        Dim total As Integer = 0
-        For Each value As Integer In vector
-            total += value
-        Next
-        Return total
+        Return vector.Sum()
     End Function
     Public Shared Function Sum(ByVal matrix As Double(,)) As Double
-        Dim total As Double = 0
-        For Each value As Double In matrix
-            total += value
-        Next
-        Return total
+        Return matrix.Cast(Of Double).Sum()
     End Function
     Public Shared Function Sum(ByVal matrix As Integer(,)) As Integer
-        Dim total As Integer = 0
-        For Each value As Integer In matrix
-            total += value
-        Next
-        Return total
+        Return matrix.Cast(Of Integer).Sum()
     End Function
 
-    Public Shared Function Max(ByVal vector As Double()) As Double
-        Return vector.Max()
-    End Function
-    Public Shared Function Max(ByVal vector As Integer()) As Integer
+    Public Shared Function Max(Of T)(ByVal vector As T()) As T
         Return vector.Max()
     End Function
     Public Shared Function Min(ByVal vector As Double()) As Double
         Return vector.Min()
     End Function
 
-    Public Shared Function GetRow(ByVal matrix As Double(,), ByVal row As Integer) As Double()
-        Dim result(matrix.GetUpperBound(1)) As Double
-        For j As Integer = 0 To result.GetUpperBound(0)
-            result(j) = matrix(row, j)
-        Next
-        Return result
+    Public Shared Function GetRow(Of T)(ByVal matrix As T(,), ByVal row As Integer) As T()
+        Return Enumerable.Range(0, matrix.GetLength(1)).Select(Function(j) matrix(row, j)).ToArray()
     End Function
-    Public Shared Function GetRow(ByVal matrix As Integer(,), ByVal row As Integer) As Integer()
-        Dim result(matrix.GetUpperBound(1)) As Integer
-        For j As Integer = 0 To result.GetUpperBound(0)
-            result(j) = matrix(row, j)
-        Next
-        Return result
-    End Function
-    Public Shared Function GetColumn(ByVal matrix As Double(,), ByVal column As Integer) As Double()
-        Dim result(matrix.GetUpperBound(0)) As Double
-        For i As Integer = 0 To result.GetUpperBound(0)
-            result(i) = matrix(i, column)
-        Next
-        Return result
-    End Function
-    Public Shared Function GetColumn(ByVal matrix As Integer(,), ByVal column As Integer) As Integer()
-        Dim result(matrix.GetUpperBound(0)) As Integer
-        For i As Integer = 0 To result.GetUpperBound(0)
-            result(i) = matrix(i, column)
-        Next
-        Return result
+    Public Shared Function GetColumn(Of T)(ByVal matrix As T(,), ByVal column As Integer) As T()
+        Return Enumerable.Range(0, matrix.GetLength(0)).Select(Function(i) matrix(i, column)).ToArray()
     End Function
     Public Shared Sub SetColumn(ByRef matrix As Double(,), ByVal column As Integer, ByVal vector As Double())
         For i As Integer = 0 To matrix.GetUpperBound(0)
@@ -89,14 +48,7 @@ Public Class MathUtility
             vector(i) = value
         Next
     End Sub
-    Public Shared Sub Fill(ByVal value As Double, ByRef matrix As Double(,))
-        For i As Integer = 0 To matrix.GetUpperBound(0)
-            For j As Integer = 0 To matrix.GetUpperBound(1)
-                matrix(i, j) = value
-            Next
-        Next
-    End Sub
-    Public Shared Sub Fill(ByVal value As String, ByRef matrix As String(,))
+    Public Shared Sub Fill(Of T)(ByVal value As T, ByRef matrix As T(,))
         For i As Integer = 0 To matrix.GetUpperBound(0)
             For j As Integer = 0 To matrix.GetUpperBound(1)
                 matrix(i, j) = value

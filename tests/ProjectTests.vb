@@ -103,7 +103,8 @@ Public Class ProjectTests
         Assert.Equal({",Rd 1,Rd 2,Rd 3,Rd 4,Rd 5,Rd 6,Rd 7,Rd 8,Rd 9,Rd 10", "row 1,A,A", "row 2,B,B", "row 3,C,C"},
                      Table("players_output_1.csv", "Round by Round Pivotal Coalition Membership").Select(Function(l, i) If(i = 0, l, String.Join(",", l.Split(","c).Take(3)))).ToArray())
         Assert.True(File.Exists(Path.Combine(folder, "players_output_3.csv")))
-        Assert.True(File.Exists(Path.Combine(folder, "players_output_4.csv")))
+        ' Each player's closest partner by position and flexibility: A and B both pick C, C picks A.
+        Assert.Equal({",A,B,C", "A,0.00,0.00,1.00", "B,0.00,0.00,1.00", "C,1.00,1.00,0.00"}, Table("players_output_4.csv", "Individual  Linkages in Networks  [Round 1]"))
         Assert.False(File.Exists(Path.Combine(folder, "players_output_5.csv")))
         Assert.False(File.Exists(Path.Combine(folder, "players_output_Debug.csv")))
     End Sub
