@@ -20,11 +20,17 @@ Public Class AdminTests
 
     ''' <summary>Opens a screen from its menu handler, runs the test's steps in it and closes it.</summary>
     Private Sub OpenScreen(handler As String, screen As Type, steps As Action(Of Form))
+        Dim failure As Exception = Nothing
         driver.OnForm(screen) = Sub(f)
-                                    steps(f)
+                                    Try
+                                        steps(f)
+                                    Catch ex As Exception
+                                        failure = ex
+                                    End Try
                                     f.Close()
                                 End Sub
         FormDriver.Invoke(main, handler, Nothing, EventArgs.Empty)
+        If failure IsNot Nothing Then Throw New Exception("The screen's steps failed", failure)
     End Sub
 
     <Fact>
@@ -66,20 +72,32 @@ Public Class AdminTests
 
     <Fact>
     Public Sub ExportWritesTheGridsHeaderAndCells()
-        Dim file = Path.GetTempFileName()
-        Using grid As New DataGridView
-            grid.Columns.Add("Email", "Email")
-            grid.Columns.Add("Status", "Status")
-            grid.AllowUserToAddRows = False
-            grid.Rows.Add("a@example.com", "ACTIVE")
-            grid.Rows.Add("b@example.com", "BLOCKED")
+        ' Each grid is filled by its own fillGrid, as a server's answer would fill it. (Mono's grid
+        ' refuses the invoice rows, which carry more values than the grid has columns.)
+        Dim screens = {Tuple.Create("mnuAdminViewGroups_Click", GetType(frmAdminGroups), CObj(New List(Of GroupViewEntry) From {New GroupViewEntry With {.SecurityCode = "COURSE123"}})),
+                       Tuple.Create("mnuAdminViewUsers_Click", GetType(frmAdminUsers), CObj(New List(Of UserViewEntry) From {New UserViewEntry With {.UserEmail = "a@example.com"}})),
+                       Tuple.Create("mnuAdminViewMachines_Click", GetType(frmAdminMachines), CObj(New List(Of MachineViewEntry) From {New MachineViewEntry With {.Email = "a@example.com"}}))}
+        For Each screen In screens
+            Dim file = Path.GetTempFileName()
+            Dim header As String = Nothing
             driver.DialogAnswer = file
-            Helper.toExcell(grid)
-        End Using
-        Assert.Equal({"Email" & vbTab & "Status", "a@example.com" & vbTab & "ACTIVE", "b@example.com" & vbTab & "BLOCKED"}, IO.File.ReadAllLines(file))
-        Assert.Equal("Grid View was exported to file " & file, driver.Messages.Single())
-        IO.File.Delete(file)
+            driver.Messages.Clear()
+            OpenScreen(screen.Item1, screen.Item2, Sub(f)
+                                                       Dim lock = f.GetType().GetField("gridLockedForUpdate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                       If lock IsNot Nothing Then lock.SetValue(f, True)
+                                                       FormDriver.Invoke(f, "fillGrid", screen.Item3)
+                                                       Dim grid = DirectCast(f.Controls.Find("dgGrid", True).Single(), DataGridView)
+                                                       header = String.Join(vbTab, grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText))
+                                                       DirectCast(f.Controls.Find("btnExport2Excel", True).Single(), Button).PerformClick()
+                                                   End Sub)
+            Dim lines = IO.File.ReadAllLines(file)
+            Assert.Equal(header, lines(0))
+            Assert.Contains(If(screen.Item2 Is GetType(frmAdminGroups), "COURSE123", "a@example.com"), lines(1).Split(CChar(vbTab)))
+            Assert.Equal("Grid View was exported to file " & file, driver.Messages.Single())
+            IO.File.Delete(file)
+        Next
     End Sub
+
     <Fact>
     Public Sub ReportingEmailsAndTesterShowsTheEula()
         OpenScreen("mnuAdmiReporting_Click", GetType(frmAdminReporting), Sub(f) DirectCast(f, frmAdminReporting).btnEmailToMe.PerformClick())
