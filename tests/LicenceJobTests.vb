@@ -91,6 +91,32 @@ Public Class LicenceJobTests
     End Sub
 
     <Fact>
+    Public Sub CtrlVPastesTheClipboardThroughPbpaste()
+        Using xclip = Process.Start(New ProcessStartInfo("xclip", "-selection clipboard") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            xclip.StandardInput.Write("pasted@example.com")
+            xclip.StandardInput.Close()
+            xclip.WaitForExit()
+        End Using
+        Dim pasted As String = Nothing
+        driver.OnForm(GetType(frmGetLicense)) = Sub(f)
+                                                    Dim form = DirectCast(f, frmGetLicense)
+                                                    form.txtEmail.Focus()
+                                                    ' Ctrl+V pressed as a person does: a real key press on the X display over the box,
+                                                    ' which the dialog's own message loop takes in; the box is read a moment later.
+                                                    Dim box = form.txtEmail.PointToScreen(New Drawing.Point(5, 5))
+                                                    Process.Start(New ProcessStartInfo("xdotool", "mousemove " & box.X & " " & box.Y & " key ctrl+v") With {.UseShellExecute = False}).WaitForExit()
+                                                    Dim later As New Timer With {.Interval = 1000, .Enabled = True}
+                                                    AddHandler later.Tick, Sub()
+                                                                               later.Dispose()
+                                                                               pasted = form.txtEmail.Text
+                                                                               form.DialogResult = DialogResult.Cancel
+                                                                           End Sub
+                                                End Sub
+        main.mnuGetFromServer.PerformClick()
+        Assert.StartsWith("pasted@example.com", pasted)
+    End Sub
+
+    <Fact>
     Public Sub RegisterShowsTheServersRefusalAtTheEmailStep()
         Dim shown As String = Nothing
         driver.OnForm(GetType(frmRegistration)) = Sub(f)
