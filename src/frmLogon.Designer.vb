@@ -72,7 +72,6 @@ Partial Class frmLogon
         '
         'btnLogon
         '
-        Me.btnLogon.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnLogon.ForeColor = System.Drawing.SystemColors.ControlText
         Me.btnLogon.Location = New System.Drawing.Point(20, 68)
         Me.btnLogon.Name = "btnLogon"

@@ -20,7 +20,10 @@ Public Class LicenceJobTests
         driver.Dispose()
     End Sub
 
-    ''' <summary>Fills frmLogon, presses Logon, keeps the error shown and cancels the dialog.</summary>
+    ''' <summary>
+    ''' Fills frmLogon and presses Logon; once the dialog's own loop has taken the click, keeps the
+    ''' error shown if the dialog is still open, and presses Cancel.
+    ''' </summary>
     Private Function LogonWith(email As String, password As String) As List(Of String)
         Dim shown As New List(Of String)
         driver.OnForm(GetType(frmLogon)) = Sub(f)
@@ -28,8 +31,10 @@ Public Class LicenceJobTests
                                                logon.txtEmail.Text = email
                                                logon.txtPassword.Text = password
                                                logon.btnLogon.PerformClick()
-                                               shown.Add(logon.lblErrorText.Text)
-                                               logon.DialogResult = DialogResult.Cancel
+                                               logon.BeginInvoke(Sub()
+                                                                     If logon.Visible Then shown.Add(logon.lblErrorText.Text)
+                                                                     logon.btnCancel.PerformClick()
+                                                                 End Sub)
                                            End Sub
         Return shown
     End Function
@@ -54,7 +59,7 @@ Public Class LicenceJobTests
     <Fact>
     Public Sub LogonShowsTheServersRefusal()
         Dim shown = LogonWith("someone@example.com", "secret")
-        main.mnuFileLogon.PerformClick()
+        Assert.False(main.logon())
         Assert.Equal("The licence server stand-in refuses GET_USER." & vbCrLf & "Logon failed.Please validate Email.", shown.Single().Replace(vbLf, vbCrLf).Replace(vbCr & vbCr, vbCr))
     End Sub
 
