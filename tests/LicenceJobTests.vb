@@ -117,6 +117,8 @@ Public Class LicenceJobTests
                                                                                form.DialogResult = DialogResult.Cancel
                                                                            End Sub
                                                 End Sub
+        ' The key press reaches the window under the pointer, so the start's splash is put away first.
+        FormDriver.Invoke(main, "ClearSplash")
         main.mnuGetFromServer.PerformClick()
         Assert.StartsWith("pasted@example.com", pasted)
     End Sub
