@@ -7,6 +7,8 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 port=${PORT:-18080}
+# Mono's file dialog starts in the Desktop folder and refuses every path where it is missing.
+mkdir -p "$HOME/Desktop"
 for project in src/ZalviTor.vbproj stubs/LicenseServer/LicenseServer.vbproj stubs/Desktop/Desktop.vbproj; do
     dotnet build "$project" -nologo -v q
 done

@@ -2,6 +2,8 @@
 # Builds the program and its tests, then runs the tests under Mono on a virtual display.
 set -euo pipefail
 cd "$(dirname "$0")"
+# Mono's file dialog starts in the Desktop folder and refuses every path where it is missing.
+mkdir -p "$HOME/Desktop"
 dotnet build ZalviTor.Tests.vbproj -nologo -v q
 runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe)
 status=0
