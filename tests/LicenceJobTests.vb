@@ -95,6 +95,12 @@ Public Class LicenceJobTests
         Assert.Equal("The licence server stand-in refuses GET_USER.", shown)
     End Sub
 
+    Private Shared Function ReadClipboard() As String
+        Using xclip = Process.Start(New ProcessStartInfo("xclip", "-o -selection clipboard") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Return xclip.StandardOutput.ReadToEnd()
+        End Using
+    End Function
+
     <Fact>
     Public Sub CtrlVPastesTheClipboardThroughPbpaste()
         Using xclip = Process.Start(New ProcessStartInfo("xclip", "-selection clipboard") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .RedirectStandardError = True})
@@ -102,20 +108,30 @@ Public Class LicenceJobTests
             xclip.StandardInput.Close()
             xclip.WaitForExit()
         End Using
+        ' xclip leaves a forked child to own the clipboard, so the text is read back before the key.
+        Dim waited = Stopwatch.StartNew()
+        Do Until ReadClipboard() = "pasted@example.com" OrElse waited.Elapsed.TotalSeconds > 5
+            Threading.Thread.Sleep(50)
+        Loop
         Dim pasted As String = Nothing
         driver.OnForm(GetType(frmGetLicense)) = Sub(f)
                                                     Dim form = DirectCast(f, frmGetLicense)
                                                     form.txtEmail.Focus()
                                                     ' Ctrl+V pressed as a person does: a real key press on the X display over the box,
-                                                    ' which the dialog's own message loop takes in; the box is read a moment later.
+                                                    ' which the dialog's own message loop takes in.
                                                     Dim box = form.txtEmail.PointToScreen(New Drawing.Point(5, 5))
                                                     Process.Start(New ProcessStartInfo("xdotool", "mousemove " & box.X & " " & box.Y & " key ctrl+v") With {.UseShellExecute = False}).WaitForExit()
-                                                    Dim later As New Timer With {.Interval = 1000, .Enabled = True}
-                                                    AddHandler later.Tick, Sub()
-                                                                               later.Dispose()
-                                                                               pasted = form.txtEmail.Text
-                                                                               form.DialogResult = DialogResult.Cancel
-                                                                           End Sub
+                                                    ' The loop takes the key in only after the timers before it, such as the fades of the
+                                                    ' earlier tests' splashes, which hold the UI thread about a second each; so the box is
+                                                    ' read until the text is there or 20 seconds have passed.
+                                                    Dim pressed = Stopwatch.StartNew()
+                                                    Dim poll As New Timer With {.Interval = 100, .Enabled = True}
+                                                    AddHandler poll.Tick, Sub()
+                                                                              If form.txtEmail.Text = "" AndAlso pressed.Elapsed.TotalSeconds < 20 Then Return
+                                                                              poll.Dispose()
+                                                                              pasted = form.txtEmail.Text
+                                                                              form.DialogResult = DialogResult.Cancel
+                                                                          End Sub
                                                 End Sub
         ' The key press reaches the window under the pointer, so the start's splash is put away first.
         FormDriver.Invoke(main, "ClearSplash")
