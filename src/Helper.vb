@@ -156,7 +156,7 @@ Public Class Helper
         Dim file As String
         Dim fdlg As New SaveFileDialog
         With fdlg
-            .CheckFileExists = True
+            .CheckFileExists = False
             .Title = "Export File Name"
             .ValidateNames = False
             .OverwritePrompt = False
@@ -181,21 +181,23 @@ Public Class Helper
         Next
         For i As Integer = 0 To grid.Rows.Count - 1
             For j As Integer = 0 To colCount - 1
-                excelSheet.Cells(i + 2, j + 1).Value = grid(j, i).Value.ToString
+                excelSheet.Cells(i + 2, j + 1).Value = Convert.ToString(grid(j, i).Value)
             Next
         Next
         excelSheet.Columns.AutoFit()
+        Dim ires As New LanveRelResult(True, "Grid View was exported to file " & file)
         Try
             excelBook.SaveAs(file, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Excel.XlSaveAsAccessMode.xlNoChange, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
         Catch ex As Exception
+            ires = New LanveRelResult(False, "Grid View was not exported to file " & file & vbNewLine & ex.Message)
         End Try
 
         excelBook.Close(Missing.Value, Missing.Value, Missing.Value)
         excelApp.Quit()
         releaseObject(excelApp)
         releaseObject(excelBook)
+        releaseObject(excelSheet)
 
-        Dim ires As New LanveRelResult(True, "Grid View was exported to file " & file)
         ires.displayMessage()
     End Sub
     Private Shared Sub releaseObject(ByVal obj As Object)

@@ -38,6 +38,7 @@ Public Class frmAdminGroups
         If status = "ALL" Then status = ""
         Dim search = txtEmail.Text
         dgGrid.Rows.Clear()
+        btnExport2Excel.Enabled = False
 
         Dim req As New Web.LanveRelRequestGetGroups(Web.EnumWebRequestAction.GET_GROUPS.ToString, status, search)
         Dim resp As New Web.LanveRelResponseGetGroups
@@ -48,7 +49,6 @@ Public Class frmAdminGroups
             If resp.Result.Status Then
                 fillGrid(resp.GroupList)
             End If
-            resp.Result.displayMessage()
 
             gridLockedForUpdate = False
         End With

@@ -15,6 +15,7 @@ Public Class frmAdminMachines
         Dim email As String = txtEmail.Text
         Dim strStatus As String = cbGroupCourseStatus.Text
         dgGrid.Rows.Clear()
+        btnExport2Excel.Enabled = False
         ' 2 optins, if all machine specify the email
         Dim req As New Web.LanveRelRequestGetMachines(Web.EnumWebRequestAction.GET_MACHINES.ToString, email, strStatus)
         Dim resp As New Web.LanveRelResponseGetMachines()
@@ -22,7 +23,6 @@ Public Class frmAdminMachines
         resp.Result.displayMessage()
         ' Rows are added only when the server reports success.
         If resp.Result.Status Then fillGrid(resp.MachineList)
-        resp.Result.displayMessage()
     End Sub 'btnRefresh_Click
 
     Private Sub fillGrid(list As List(Of MachineViewEntry))

@@ -50,6 +50,7 @@ Public Class frmAdminUsers
 
         'clear existing datagrid
         dgGrid.Rows.Clear()
+        btnExport2Excel.Enabled = False
 
         Dim req As New LanveRelRequestGetUsers(EnumWebRequestAction.GET_USERS.ToString(), strStatus, str, strPrimary)
         Dim resp As New LanveRelResponseGetUsers
@@ -60,9 +61,6 @@ Public Class frmAdminUsers
         If resp.Result.Status Then
             fillGrid(resp.UserList)
         End If
-
-        'always display response message
-        resp.Result.displayMessage()
     End Sub
 
     Private Sub fillGrid(list As List(Of UserViewEntry))
@@ -150,22 +148,22 @@ Public Class frmAdminUsers
 
             uModel.ID = Integer.Parse(dgGrid.Rows(rowIndex).Cells("ID").Value.ToString())
 
-            currValue = dgGrid.Rows(rowIndex).Cells("Status").Value.ToString()
+            currValue = Convert.ToString(dgGrid.Rows(rowIndex).Cells("Status").Value)
             uModel.Status = [Enum].Parse(GetType(EnumStatus), currValue)
 
-            currValue = dgGrid.Rows(rowIndex).Cells("UserAccessLevel").Value.ToString()
+            currValue = Convert.ToString(dgGrid.Rows(rowIndex).Cells("UserAccessLevel").Value)
             uModel.AccessLevel = [Enum].Parse(GetType(EnumAccessLevel), currValue)
 
-            currValue = dgGrid.Rows(rowIndex).Cells("Email").Value.ToString()
+            currValue = Convert.ToString(dgGrid.Rows(rowIndex).Cells("Email").Value)
             uModel.Email = currValue
 
-            currValue = dgGrid.Rows(rowIndex).Cells("EmailConfirmed").Value.ToString()
+            currValue = Convert.ToString(dgGrid.Rows(rowIndex).Cells("EmailConfirmed").Value)
             uModel.EmailConfirmed = currValue
 
-            currValue = dgGrid.Rows(rowIndex).Cells("DateExpire").Value.ToString()
+            currValue = Convert.ToString(dgGrid.Rows(rowIndex).Cells("DateExpire").Value)
             uModel.DateExpire = currValue
 
-            currValue = dgGrid.Rows(rowIndex).Cells("Password").Value.ToString()
+            currValue = Convert.ToString(dgGrid.Rows(rowIndex).Cells("Password").Value)
             uModel.Password = currValue
             gModel.ID = Integer.Parse(dgGrid.Rows(rowIndex).Cells("GroupID").Value.ToString())
 

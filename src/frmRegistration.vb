@@ -28,6 +28,7 @@ Public Class frmRegistration
         ' no items.
         cbRegistrationType.SelectedIndex = 0
 
+        cbAccessLevel.Items.Clear()
         Dim accessLevelStrings() As String = Group.getAccessLevelStrings(registrationType)
         For Each levelStr As String In accessLevelStrings
             cbAccessLevel.Items.Add(levelStr)

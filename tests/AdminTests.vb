@@ -72,13 +72,14 @@ Public Class AdminTests
 
     <Fact>
     Public Sub ExportWritesTheGridsHeaderAndCells()
-        ' Each grid is filled by its own fillGrid, as a server's answer would fill it. (Mono's grid
-        ' refuses the invoice rows, which carry more values than the grid has columns.)
+        ' Each grid is filled by its own fillGrid, as a server's answer would fill it, the users' row
+        ' with an empty cell; each export goes to a new file. (Mono's grid refuses the invoice rows,
+        ' which carry more values than the grid has columns.)
         Dim screens = {Tuple.Create("mnuAdminViewGroups_Click", GetType(frmAdminGroups), CObj(New List(Of GroupViewEntry) From {New GroupViewEntry With {.SecurityCode = "COURSE123"}})),
-                       Tuple.Create("mnuAdminViewUsers_Click", GetType(frmAdminUsers), CObj(New List(Of UserViewEntry) From {New UserViewEntry With {.UserEmail = "a@example.com"}})),
+                       Tuple.Create("mnuAdminViewUsers_Click", GetType(frmAdminUsers), CObj(New List(Of UserViewEntry) From {New UserViewEntry With {.UserEmail = "a@example.com", .Password = Nothing}})),
                        Tuple.Create("mnuAdminViewMachines_Click", GetType(frmAdminMachines), CObj(New List(Of MachineViewEntry) From {New MachineViewEntry With {.Email = "a@example.com"}}))}
         For Each screen In screens
-            Dim file = Path.GetTempFileName()
+            Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
             Dim header As String = Nothing
             driver.DialogAnswer = file
             driver.Messages.Clear()
@@ -96,6 +97,33 @@ Public Class AdminTests
             Assert.Equal("Grid View was exported to file " & file, driver.Messages.Single())
             IO.File.Delete(file)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub ExportSaysWhenTheFileCannotBeWritten()
+        Dim file = Path.Combine(Path.GetTempPath(), New String("x"c, 300) & ".xlsx")
+        driver.DialogAnswer = file
+        OpenScreen("mnuAdminViewMachines_Click", GetType(frmAdminMachines), Sub(f)
+                                                                                 FormDriver.Invoke(f, "fillGrid", New List(Of MachineViewEntry) From {New MachineViewEntry})
+                                                                                 DirectCast(f, frmAdminMachines).btnExport2Excel.PerformClick()
+                                                                             End Sub)
+        Assert.StartsWith("Grid View was not exported to file " & file, driver.Messages.Single())
+    End Sub
+
+    <Fact>
+    Public Sub EditingAUserWhoseRowHasAnEmptyCellSendsTheUpdate()
+        Dim cursor As Cursor = Nothing
+        OpenScreen("mnuAdminViewUsers_Click", GetType(frmAdminUsers), Sub(f)
+                                                                           Dim users = DirectCast(f, frmAdminUsers)
+                                                                           Dim lock = GetType(frmAdminUsers).GetField("gridLockedForUpdate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                                           lock.SetValue(users, True)
+                                                                           FormDriver.Invoke(users, "fillGrid", New List(Of UserViewEntry) From {New UserViewEntry With {.UserEmail = "a@example.com", .Password = Nothing}})
+                                                                           lock.SetValue(users, False)
+                                                                           users.dgGrid.Rows(0).Cells("Status").Value = "ACTIVE"
+                                                                           cursor = users.Cursor
+                                                                       End Sub)
+        Assert.Equal("DB update failed - please report to application support." & vbNewLine & "The licence server stand-in refuses UPDATE_USER_SHORT.", driver.Messages.Last())
+        Assert.Equal(Cursors.Default, cursor)
     End Sub
 
     <Fact>

@@ -9,7 +9,10 @@ Public Class FormDriver
     Public ReadOnly Messages As New List(Of String)
     ''' <summary>What the next message box is answered with.</summary>
     Public MessageAnswer As DialogResult = DialogResult.Yes
-    ''' <summary>The path the next file or folder dialog is answered with; Nothing cancels it.</summary>
+    ''' <summary>
+    ''' The path the next file or folder dialog is answered with; Nothing cancels it. A file dialog
+    ''' takes it once, so a dialog that refuses the name is cancelled when it asks again.
+    ''' </summary>
     Public DialogAnswer As String = Nothing
     ''' <summary>What the test does with a dialog of the program's own when it opens, by type.</summary>
     Public ReadOnly OnForm As New Dictionary(Of Type, Action(Of Form))
@@ -37,7 +40,10 @@ Public Class FormDriver
                 Else
                     ' A file dialog is answered as a person does: the name typed, then Open or Save.
                     GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog).Text = DialogAnswer
-                    DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                    ' The click is posted, so a message box it opens is answered by a later tick.
+                    Dim button = DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button)
+                    form.BeginInvoke(Sub() button.PerformClick())
+                    DialogAnswer = Nothing
                 End If
             ElseIf OnForm.ContainsKey(form.GetType()) AndAlso form.Visible AndAlso handled.Add(form) Then
                 Dim act = OnForm(form.GetType())
