@@ -240,8 +240,8 @@ Public Class LanveRel
 
     End Sub
     ''' <summary>
-    ''' Copies the controls back into ProjectData. Integer.Parse and Double.Parse throw on empty or
-    ''' non-numeric text, so every numeric box must already hold a number when this runs.
+    ''' Copies the controls back into ProjectData. Empty or non-numeric text is copied as 0 and left
+    ''' for ValidateUserEntries, which checks the boxes' text, to report.
     ''' </summary>
     Private Sub PopulateProjectFromControls()
 
@@ -250,24 +250,24 @@ Public Class LanveRel
         projData.directory = lblProjectDirectory.Text
         projData.ID = txtProjectID.Text
         projData.name = txtProjectName.Text
-        projData.maxBargainingRounds = Integer.Parse(txtNumberBargainingRounds.Text)
+        projData.maxBargainingRounds = CInt(Val(txtNumberBargainingRounds.Text))
         ' Reset to 0 first. A value of 0 is what ValidateUserEntries reads as "optimize not used".
         projData.optimizationStartBargainingRound = 0
         If cbOptimize.Checked And (txtStartingBargeningRound.TextLength > 0) Then
-            projData.optimizationStartBargainingRound = Integer.Parse(txtStartingBargeningRound.Text)
+            projData.optimizationStartBargainingRound = CInt(Val(txtStartingBargeningRound.Text))
         End If
-        projData.maxShockedRounds = Integer.Parse(txtNumberShockedRounds.Text)
+        projData.maxShockedRounds = CInt(Val(txtNumberShockedRounds.Text))
 
 
-        projData.probabilityShocks(ProjectData.SALIENCE) = Double.Parse(txtSalience.Text)
-        projData.probabilityShocks(ProjectData.INFLUENCE) = Double.Parse(txtResources.Text)
-        projData.probabilityShocks(ProjectData.FLEXIBILITY) = Double.Parse(txtFlexibility.Text)
-        projData.probabilityShocks(ProjectData.POSITION) = Double.Parse(txtPosition.Text)
+        Double.TryParse(txtSalience.Text, projData.probabilityShocks(ProjectData.SALIENCE))
+        Double.TryParse(txtResources.Text, projData.probabilityShocks(ProjectData.INFLUENCE))
+        Double.TryParse(txtFlexibility.Text, projData.probabilityShocks(ProjectData.FLEXIBILITY))
+        Double.TryParse(txtPosition.Text, projData.probabilityShocks(ProjectData.POSITION))
 
-        projData.probabilityShocksMagnitude(ProjectData.SALIENCE) = Double.Parse(txtSalienceMagnitude.Text)
-        projData.probabilityShocksMagnitude(ProjectData.INFLUENCE) = Double.Parse(txtResourcesMagnitude.Text)
-        projData.probabilityShocksMagnitude(ProjectData.FLEXIBILITY) = Double.Parse(txtFlexibilityMagnitude.Text)
-        projData.probabilityShocksMagnitude(ProjectData.POSITION) = Double.Parse(txtPositionMagnitude.Text)
+        Double.TryParse(txtSalienceMagnitude.Text, projData.probabilityShocksMagnitude(ProjectData.SALIENCE))
+        Double.TryParse(txtResourcesMagnitude.Text, projData.probabilityShocksMagnitude(ProjectData.INFLUENCE))
+        Double.TryParse(txtFlexibilityMagnitude.Text, projData.probabilityShocksMagnitude(ProjectData.FLEXIBILITY))
+        Double.TryParse(txtPositionMagnitude.Text, projData.probabilityShocksMagnitude(ProjectData.POSITION))
 
         ' CheckState.Unchecked is 0, so both Checked and Indeterminate count as on.
         projData.Networker = (cbAnalyzeNetworking.CheckState <> 0)
@@ -301,7 +301,7 @@ Public Class LanveRel
         ProjectData.clearInstance()
 
         'create new instance
-        projData.NewProject()
+        If Not projData.NewProject() Then Return
         Me.Text = "Predictioneer's Game - Project: " & projData.ID
         PopulateControlsFromProject()
         ClearSplash()
@@ -391,6 +391,7 @@ Public Class LanveRel
 
         Dim myModel As New Model
         If Not myModel.init(Me) Then
+            Me.Cursor = currentCursor
             Return
         End If
         ' Switches to the first tab, which holds the progress bar and label, and repaints it
@@ -557,12 +558,11 @@ Public Class LanveRel
         End If
     End Sub
     ''' <summary>
-    ''' Same filter as CheckNumericEntry without the string "." comparison; the '.' character still
-    ''' passes here.
+    ''' Same filter as CheckNumericEntry without '.', so only whole numbers can be typed.
     ''' </summary>
     Private Sub CheckIntegerEntry(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim keyEntry As Boolean = False
-        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar.Equals(ChrW(Keys.Back)) Or e.KeyChar.Equals(ChrW(127)) Or e.KeyChar.Equals("."c) Then
+        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar.Equals(ChrW(Keys.Back)) Or e.KeyChar.Equals(ChrW(127)) Then
             keyEntry = True
         Else
             keyEntry = False
@@ -624,12 +624,11 @@ Public Class LanveRel
         System.Windows.Forms.Application.DoEvents()
         Dim errorMsg As String = ""
         Dim i As Integer
-        ' Integer.Parse throws if this box is empty.
-        ProjectData.maxShockedRounds = Integer.Parse(txtNumberShockedRounds.Text)
+        ProjectData.maxShockedRounds = CInt(Val(txtNumberShockedRounds.Text))
 
         If cbOptimize.Checked Then
-            ProjectData.optimizationStartBargainingRound = Integer.Parse(txtStartingBargeningRound.Text)
-            errorMsg = errorMsg & checkNumericField(txtStartingBargeningRound.Text, 1, ProjectData.optimizationStartBargainingRound, "Optimization Start Bargaining Roundmust be between 1 and " & ProjectData.optimizationStartBargainingRound.ToString)
+            ProjectData.optimizationStartBargainingRound = CInt(Val(txtStartingBargeningRound.Text))
+            errorMsg = errorMsg & checkNumericField(txtStartingBargeningRound.Text, 1, ProjectData.maxBargainingRounds, "Optimization Start Bargaining Roundmust be between 1 and " & ProjectData.maxBargainingRounds.ToString)
         End If
 
         errorMsg = errorMsg & checkNumericField(txtSalience.Text, 0, 100, "Salience Shocks must be greater than 0 and less than 100.")
@@ -837,16 +836,16 @@ Public Class LanveRel
             Dim dataRow As DataRow
             For Each dataRow In rowData.Rows
                 Dim player1 As Player = New Player
-                player1.group = dataRow.Item(0)
-                player1.name = dataRow.Item(1)
-                player1.influence = dataRow.Item(2)
-                player1.position = dataRow.Item(3)
-                player1.salience = dataRow.Item(4)
-                player1.flexibility = dataRow.Item(5)
-                player1.veto = dataRow.Item(6)
-                player1.fixedPosition = dataRow.Item(7)
-                player1.randomShocks = dataRow.Item(8)
-                player1.optimize = dataRow.Item(9)
+                player1.group = dataRow.Item(0).ToString
+                player1.name = dataRow.Item(1).ToString
+                player1.influence = If(dataRow.IsNull(2), 0, dataRow.Item(2))
+                player1.position = If(dataRow.IsNull(3), 0, dataRow.Item(3))
+                player1.salience = If(dataRow.IsNull(4), 0, dataRow.Item(4))
+                player1.flexibility = If(dataRow.IsNull(5), 0, dataRow.Item(5))
+                player1.veto = If(dataRow.IsNull(6), 0, dataRow.Item(6))
+                player1.fixedPosition = If(dataRow.IsNull(7), 0, dataRow.Item(7))
+                player1.randomShocks = If(dataRow.IsNull(8), 0, dataRow.Item(8))
+                player1.optimize = If(dataRow.IsNull(9), 0, dataRow.Item(9))
                 playerData(i) = player1
                 i += 1
             Next
@@ -1347,6 +1346,7 @@ Public Class LanveRel
         If frm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
             resultcontine = frm.Continue2Registration
         Else
+            frm.Dispose()
             Return False
         End If
         frm.Dispose()

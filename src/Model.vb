@@ -611,7 +611,7 @@ Public Class Model
                 If pA > 50 Then
                     medianPos = nA
                 Else
-                    medianPos = 0.5 * (nA + nB)
+                    medianPos = 0.5 * (nA + pB)
                 End If
 
                 ' The round's mean forecast is weighted by influence times salience, not by
@@ -1743,7 +1743,7 @@ Public Class Model
                         ElseIf costDifference(i, j) < 0 Then
                             salient(i, j) = salient(i, j) - salient(i, j) * Abs(costDifference(i, j))
                         End If
-                        salient(i, j) = Max(Min(salient(i, j), maxProbabilityPer(iSal)), minProbabilityPer(iSal))
+                        salient(i, j) = Max(Min(salient(i, j), maxProbabilityPer(iSal) / 100), minProbabilityPer(iSal) / 100)
                     Next
                 Next
 
@@ -1938,7 +1938,7 @@ Public Class Model
             For j = 0 To nRoundsM1
                 costColumn = MathUtility.GetColumn(rbrCost, j)
                 totalSum = MathUtility.Sum(costColumn)
-                MathUtility.SetColumn(rbrCost, j, MathUtility.DoFunction(costColumn, "/", totalSum))
+                If totalSum <> 0 Then MathUtility.SetColumn(rbrCost, j, MathUtility.DoFunction(costColumn, "/", totalSum))
             Next
             For i = 0 To nm1
                 For j = 0 To nRoundsM1

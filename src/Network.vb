@@ -152,7 +152,7 @@ Module Network
             For n = 0 To c
                 For m = 0 To c
                     If Not m.Equals(n) And B0(m).Equals(B0(n)) And B0(m).Equals(ww(i)) Then
-                        l3(i) = l3(n) + c1b(m)
+                        l3(i) = l3(i) + c1b(m)
                     End If
                 Next m
             Next n
@@ -266,7 +266,9 @@ Module Network
         Dim mxforecast As Double
         For i = 0 To c
             newnetSorted(i, 4) = Math.Abs(newnetSorted(i, 1) - tforecast)
-            If newnetSorted(i, 4).Equals(Min(GetColumn(newnet, 4))) Then
+        Next i
+        For i = 0 To c
+            If newnetSorted(i, 4).Equals(Min(GetColumn(newnetSorted, 4))) Then
                 mxforecast = newnetSorted(i, 0)
             End If
             ' A row with group id 0 gets distance 1000 while no winning group is set yet.

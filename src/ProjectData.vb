@@ -97,8 +97,8 @@ Public Class ProjectData
         maxBargainingRounds = 10
         optimizationStartBargainingRound = 1
         maxShockedRounds = 10
-        probabilityShocks.Initialize()
-        probabilityShocksMagnitude.Initialize()
+        Array.Clear(probabilityShocks, 0, probabilityShocks.Length)
+        Array.Clear(probabilityShocksMagnitude, 0, probabilityShocksMagnitude.Length)
         maxStrategicOptimizers = 0
         strategicOptimizers = Nothing
         Networker = True 'corresponds to "FlowNetwork"   IsThereACoalitionNetwork = ToggleNetworker.BooleanValue
@@ -121,7 +121,7 @@ Public Class ProjectData
         myDirectory.ShowNewFolderButton = True
         myDirectory.SelectedPath = "C:\"
         myDirectory.Description = "Select directory where project files will be stored"
-        myDirectory.ShowDialog()
+        If myDirectory.ShowDialog() <> DialogResult.OK Then Return False
         If myDirectory.SelectedPath.Length > 0 Then
             directory = myDirectory.SelectedPath
         End If
@@ -151,7 +151,7 @@ Public Class ProjectData
     ''' </summary>
     Public Function ReadProjectFile(ByVal fileName As String) As Boolean
         If Not System.IO.File.Exists(fileName) Then
-            MsgBox("{0} file does not exist." & fileName, MsgBoxStyle.OkOnly, "Input File Error")
+            MsgBox(String.Format("{0} file does not exist.", fileName), MsgBoxStyle.OkOnly, "Input File Error")
             Return False
         End If
         Dim infile As System.IO.StreamReader
@@ -249,18 +249,17 @@ Public Class ProjectData
     Public Function WriteRProjectFile(ByVal fileName As String) As Boolean
         Dim outfile As System.IO.StreamWriter
         outfile = System.IO.File.CreateText(fileName)
-        outfile.WriteLine("Group" & vbTab & "Name" & vbTab & "Influence" & vbTab & "Position" & vbTab & "Salience" & vbTab & "Flexibility" & vbTab & "Veto" & vbTab & "FixedPosition" & vbTab & "RandomShocks  Optimize") 'ensure that there is a header line every time
+        outfile.WriteLine("Group" & vbTab & "Name" & vbTab & "Influence" & vbTab & "Position" & vbTab & "Salience" & vbTab & "Flexibility" & vbTab & "Veto" & vbTab & "FixedPosition" & vbTab & "RandomShocks" & vbTab & "Optimize") 'ensure that there is a header line every time
 
         ' Start Players Records
         If Not IsNothing(originalPlayerData) Then
             For i As Integer = 0 To originalPlayerData.GetLength(0) - 1
                 Dim player As Player = DirectCast(originalPlayerData.GetValue(i), Player)
                 Dim line As String = ""
-                ' "F" is fixed-point with the culture's default decimal count, so 0.5 becomes
-                ' "0.50" when that count is 2.
-                line = player.group.ToString & listSeparator & player.name.ToString & listSeparator & player.influence.ToString("F") & listSeparator & player.position.ToString("F") & listSeparator
-                line += player.salience.ToString("F") & listSeparator & player.flexibility.ToString("F") & listSeparator & player.veto.ToString("F") & listSeparator
-                line += player.fixedPosition.ToString("F") & listSeparator & player.randomShocks.ToString("F") & listSeparator & player.optimize.ToString("F")
+                ' "R" writes each value so that it reads back unchanged.
+                line = player.group.ToString & listSeparator & player.name.ToString & listSeparator & player.influence.ToString("R") & listSeparator & player.position.ToString("R") & listSeparator
+                line += player.salience.ToString("R") & listSeparator & player.flexibility.ToString("R") & listSeparator & player.veto.ToString("R") & listSeparator
+                line += player.fixedPosition.ToString("R") & listSeparator & player.randomShocks.ToString("R") & listSeparator & player.optimize.ToString("R")
                 outfile.WriteLine(line)
             Next
         End If
@@ -306,9 +305,9 @@ Public Class ProjectData
             For i As Integer = 0 To Players - 1
                 Dim player As Player = DirectCast(originalPlayerData.GetValue(i), Player)
                 Dim line As String = ""
-                line = player.group.ToString & listSeparator & player.name.ToString & listSeparator & player.influence.ToString("F") & listSeparator & player.position.ToString("F") & listSeparator
-                line += player.salience.ToString("F") & listSeparator & player.flexibility.ToString("F") & listSeparator & player.veto.ToString("F") & listSeparator
-                line += player.fixedPosition.ToString("F") & listSeparator & player.randomShocks.ToString("F") & listSeparator & player.optimize.ToString("F")
+                line = player.group.ToString & listSeparator & player.name.ToString & listSeparator & player.influence.ToString("R") & listSeparator & player.position.ToString("R") & listSeparator
+                line += player.salience.ToString("R") & listSeparator & player.flexibility.ToString("R") & listSeparator & player.veto.ToString("R") & listSeparator
+                line += player.fixedPosition.ToString("R") & listSeparator & player.randomShocks.ToString("R") & listSeparator & player.optimize.ToString("R")
                 outfile.WriteLine(line)
             Next
         End If
@@ -385,7 +384,7 @@ Public Class ProjectData
     ' reading R version file
     Public Function ReadRProjectFile(ByVal fileName As String) As Boolean
         If Not System.IO.File.Exists(fileName) Then
-            MsgBox("{0} file does not exist." & fileName, MsgBoxStyle.OkOnly, "Input File Error")
+            MsgBox(String.Format("{0} file does not exist.", fileName), MsgBoxStyle.OkOnly, "Input File Error")
             Return False
         End If
         Dim infile As System.IO.StreamReader
@@ -489,6 +488,7 @@ Public Class ProjectData
         If numCol < mandatoryNumCol Then
             infile = System.IO.File.OpenText(fileName)
             Dim answer As MsgBoxResult = MsgBox("Input file contains " & numCol.ToString & " columns while " & defaultNumCol.ToString & " are expected." & Environment.NewLine & infile.ReadToEnd, vbOKCancel, "Input File Error")
+            infile.Close()
             If answer.Equals(MsgBoxResult.Cancel) Then
                 originalPlayerData = Nothing
                 dataAray = Nothing

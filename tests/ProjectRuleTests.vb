@@ -30,6 +30,8 @@ Public Class ProjectRuleTests
         Assert.True(ProjectData.getInstance().ReadRProjectFile(file))
         Assert.StartsWith("Input file contains 2 columns while 10 are expected.", driver.Messages.Last())
         Assert.Equal({"A"}, ProjectData.originalPlayerData.Select(Function(p) p.name).ToArray())
+        ' The file shown in the dialog is closed again.
+        IO.File.Open(file, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
         driver.MessageAnswer = DialogResult.Cancel
         Assert.False(ProjectData.getInstance().ReadRProjectFile(file))
         Assert.Null(ProjectData.originalPlayerData)
@@ -49,11 +51,20 @@ Public Class ProjectRuleTests
         main.txtNumberBargainingRounds.Text = "1"
         main.txtSalienceMagnitude.Text = "5"
         main.txtProjectName.Text = ""
+        main.txtNumberShockedRounds.Text = ""
+        main.cbOptimize.Checked = True
+        main.txtStartingBargeningRound.Text = "20"
+        ' A row the user adds with only a name.
+        DirectCast(main.PlayersDataGrid.DataSource, DataTable).Rows.Add("G2", "B")
+        ' The rounds boxes take whole numbers only.
+        Dim dot As New KeyPressEventArgs("."c)
+        FormDriver.Invoke(main, "txtNumberBargainingRounds_KeyPress", main.txtNumberBargainingRounds, dot)
+        Assert.True(dot.Handled)
         driver.Messages.Clear()
         Assert.False(Validate(main))
         Dim message = driver.Messages.Single()
         Assert.DoesNotContain("Salience must be", message)
-        For Each rule In {"# Number of Bargaining Rounds must be between 2 and 255", "Salience - Shock deviation cannot be specified when shock probaility is 0", "Project Name is required.", "Influence must be greater than 0."}
+        For Each rule In {"# Number of Bargaining Rounds must be between 2 and 255", "# Number of Shocked Rounds must be between 0 and 255", "Optimization Start Bargaining Roundmust be between 1 and 1", "Salience - Shock deviation cannot be specified when shock probaility is 0", "Project Name is required.", "Influence must be greater than 0."}
             Assert.Contains(rule, message)
         Next
         main.Close()

@@ -100,13 +100,51 @@ Public Class ProjectTests
         Dim proposals = Table("players_output_2.csv", "Credible Proposals  [Round 1]")
         Assert.Equal(",A,B,C,Position", proposals(0))
         Assert.Equal("Position,0.00,100.00,50.00,None", proposals(4))
-        Assert.Equal({",Rd 1,Rd 2,Rd 3,Rd 4,Rd 5,Rd 6,Rd 7,Rd 8,Rd 9,Rd 10", "row 1,A,A", "row 2,B,B", "row 3,C,C"},
-                     Table("players_output_1.csv", "Round by Round Pivotal Coalition Membership").Select(Function(l, i) If(i = 0, l, String.Join(",", l.Split(","c).Take(3)))).ToArray())
+        ' All three form one network, and it is the pivotal coalition in every round.
+        Assert.Equal({",Rd 1,Rd 2,Rd 3,Rd 4,Rd 5,Rd 6,Rd 7,Rd 8,Rd 9,Rd 10", "row 1,A,A,A,A,A,A,A,A,A,A", "row 2,B,B,B,B,B,B,B,B,B,B", "row 3,C,C,C,C,C,C,C,C,C,C"},
+                     Table("players_output_1.csv", "Round by Round Pivotal Coalition Membership"))
         Assert.True(File.Exists(Path.Combine(folder, "players_output_3.csv")))
         ' Each player's closest partner by position and flexibility: A and B both pick C, C picks A.
         Assert.Equal({",A,B,C", "A,0.00,0.00,1.00", "B,0.00,0.00,1.00", "C,1.00,1.00,0.00"}, Table("players_output_4.csv", "Individual  Linkages in Networks  [Round 1]"))
         Assert.False(File.Exists(Path.Combine(folder, "players_output_5.csv")))
         Assert.False(File.Exists(Path.Combine(folder, "players_output_Debug.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub RunKeepsTheMedianSalienceAndPermeabilityRules()
+        main.license = New License With {.AccessLevel = Helper.EnumAccessLevel.ADMIN}
+        ' Equal influence: the cumulative share reaches exactly 50 at B, the lower position.
+        File.WriteAllText(Path.Combine(folder, "players.txt"), "header" & vbLf & "G1,A,40,100,34,0,0,0,0,0" & vbLf & "G2,B,40,0,5,100,0,0,0,0" & vbLf)
+        Import()
+        Assert.True(FormDriver.RunBehindLicenceCheck(main), String.Join("|", driver.Messages))
+        Dim forecasts = Table("players_output_1.csv", "Round by Round Forecasts").Select(Function(l) l.Split(","c)).ToArray()
+        Assert.Equal({"Security Forecast", "0.00"}, forecasts(3).Take(2))
+        ' A bears more cost than B in round 1, so A's pairwise salience toward B rises to its cap
+        ' of 1, and A's round 2 salience is the row mean (0.34 + 1) / 2.
+        Assert.Equal("A,34.00,67.00", String.Join(",", Table("players_output_1.csv", "Round by Round Salience")(1).Split(","c).Take(3)))
+        ' A, B and C form a network and D stands outside it. The network's permeability, in C's
+        ' row, adds D's utility to each member once for each other member: twice D's own.
+        File.WriteAllText(Path.Combine(folder, "players.txt"), "header" & vbLf & "G1,A,57,100,59,0,0,0,0,0" & vbLf & "G2,B,52,93,32,100,0,0,0,0" & vbLf & "G3,C,47,100,87,50,0,0,0,0" & vbLf & "G4,D,50,24,73,100,0,0,0,0" & vbLf)
+        Import()
+        Assert.True(FormDriver.RunBehindLicenceCheck(main), String.Join("|", driver.Messages))
+        Dim networks = Table("players_output_4.csv", "Networks  [Round 1]").Select(Function(l) l.Split(","c)).ToArray()
+        Assert.Equal({"3.00", "0.28"}, {networks(3)(1), networks(3)(4)})
+        Assert.Equal({"0.00", "0.14"}, {networks(4)(1), networks(4)(6)})
+    End Sub
+
+    <Fact>
+    Public Sub NewProjectClearsTheShocksAndItsCancelKeepsTheProject()
+        Import()
+        main.txtPosition.Text = "50"
+        main.txtPositionMagnitude.Text = "30"
+        FormDriver.Invoke(main, "PopulateProjectFromControls")
+        driver.DialogAnswer = Nothing
+        main.mnuNewProject.PerformClick()
+        Assert.Equal(folder, main.lblProjectDirectory.Text)
+        Assert.Equal("players", main.txtProjectID.Text)
+        driver.DialogAnswer = folder
+        main.mnuNewProject.PerformClick()
+        Assert.Equal({"0", "0"}, {main.txtPosition.Text, main.txtPositionMagnitude.Text})
     End Sub
 
     <Fact>
@@ -138,6 +176,7 @@ Public Class ProjectTests
     <Fact>
     Public Sub SaveOnExitWritesAFileThatOpenProjectReadsBack()
         Import()
+        main.PlayersDataGrid.Rows(0).Cells(2).Value = 12.345
         main.txtProjectID.Text = "saved"
         ProjectData.getInstance().dirty = True
         driver.MessageAnswer = DialogResult.Yes
