@@ -120,10 +120,9 @@ Public Class frmAdminGroups
         Me.Cursor = Cursors.WaitCursor
         Dim t As DataGridViewRow = dgGrid.Rows(row)
         Dim g As Group = New Group
-        ' The whole row is sent, not just the edited cell, so every read cell must hold a value or
-        ' ToString fails.
+        ' The whole row is sent, not just the edited cell.
         g.ID = Integer.Parse(CType(dgGrid.Rows(row).Cells("ID").Value.ToString, String))
-        g.SecurityCode = dgGrid.Rows(row).Cells("SecurityCode").Value.ToString
+        g.SecurityCode = Convert.ToString(dgGrid.Rows(row).Cells("SecurityCode").Value)
         Dim v As String = CType(dgGrid.Rows(row).Cells("Access").Value.ToString, String)
         g.AccessLevel = DirectCast(System.Enum.Parse(GetType(Helper.EnumAccessLevel), v), Integer)
         g.DateExpire = dgGrid.Rows(row).Cells("DateExpire").Value.ToString

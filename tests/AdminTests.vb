@@ -111,19 +111,23 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub EditingAUserWhoseRowHasAnEmptyCellSendsTheUpdate()
-        Dim cursor As Cursor = Nothing
-        OpenScreen("mnuAdminViewUsers_Click", GetType(frmAdminUsers), Sub(f)
-                                                                           Dim users = DirectCast(f, frmAdminUsers)
-                                                                           Dim lock = GetType(frmAdminUsers).GetField("gridLockedForUpdate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                                                           lock.SetValue(users, True)
-                                                                           FormDriver.Invoke(users, "fillGrid", New List(Of UserViewEntry) From {New UserViewEntry With {.UserEmail = "a@example.com", .Password = Nothing}})
-                                                                           lock.SetValue(users, False)
-                                                                           users.dgGrid.Rows(0).Cells("Status").Value = "ACTIVE"
-                                                                           cursor = users.Cursor
-                                                                       End Sub)
-        Assert.Equal("DB update failed - please report to application support." & vbNewLine & "The licence server stand-in refuses UPDATE_USER_SHORT.", driver.Messages.Last())
-        Assert.Equal(Cursors.Default, cursor)
+    Public Sub EditingARowWithAnEmptyCellSendsTheUpdate()
+        ' Each grid gets a row with an empty cell, as a server's answer without that value fills it.
+        Dim screens = {Tuple.Create("mnuAdminViewUsers_Click", GetType(frmAdminUsers), CObj(New List(Of UserViewEntry) From {New UserViewEntry With {.UserEmail = "a@example.com", .Password = Nothing}}), "UPDATE_USER_SHORT"),
+                       Tuple.Create("mnuAdminViewGroups_Click", GetType(frmAdminGroups), CObj(New List(Of GroupViewEntry) From {New GroupViewEntry With {.SecurityCode = Nothing}}), "UPDATE_GROUP_SHORT")}
+        For Each screen In screens
+            Dim cursor As Cursor = Nothing
+            OpenScreen(screen.Item1, screen.Item2, Sub(f)
+                                                       Dim lock = screen.Item2.GetField("gridLockedForUpdate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                       lock.SetValue(f, True)
+                                                       FormDriver.Invoke(f, "fillGrid", screen.Item3)
+                                                       lock.SetValue(f, False)
+                                                       DirectCast(f.Controls.Find("dgGrid", True).Single(), DataGridView).Rows(0).Cells("Status").Value = "ACTIVE"
+                                                       cursor = f.Cursor
+                                                   End Sub)
+            Assert.Equal("DB update failed - please report to application support." & vbCrLf & "The licence server stand-in refuses " & screen.Item4 & ".", driver.Messages.Last())
+            Assert.Equal(Cursors.Default, cursor)
+        Next
     End Sub
 
     <Fact>
