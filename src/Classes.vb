@@ -287,7 +287,7 @@ Public Class License : Inherits LicenseBase
 
         Return builder.ToString()
     End Function
-    Public Function toJasonString() As String
+    Public Function toJsonString() As String
         Dim stream As MemoryStream = New MemoryStream()
         Dim settings As DataContractJsonSerializerSettings = New DataContractJsonSerializerSettings()
         Dim serializer As DataContractJsonSerializer = New DataContractJsonSerializer(Me.GetType())

@@ -152,7 +152,7 @@ Public Class Helper
 
         Return result
     End Function
-    Public Shared Sub toExcell(grid As DataGridView)
+    Public Shared Sub toExcel(grid As DataGridView)
         Dim file As String
         Dim fdlg As New SaveFileDialog
         With fdlg

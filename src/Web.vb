@@ -32,7 +32,7 @@ Public Class Web
     Public Class LanveRelRequestBase
         Public ClientVersion As String = Helper.ClientVersion
         Public Action As String
-        Public Function toJasonString() As String
+        Public Function toJsonString() As String
             Dim m As New MemoryStream()
             Dim ser As New DataContractJsonSerializer(Me.GetType())
             ser.WriteObject(m, Me)
@@ -481,7 +481,7 @@ Public Class Web
             HttpWReq.ContentType = "application/x-www-form-urlencoded"
             HttpWReq.Timeout = Timeout
 
-            Dim ByteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(request.toJasonString)
+            Dim ByteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(request.toJsonString)
             HttpWReq.ContentLength = ByteArray.Length
             Dim RequestStream As Stream = HttpWReq.GetRequestStream()
             RequestStream.Write(ByteArray, 0, ByteArray.Length)
@@ -494,19 +494,19 @@ Public Class Web
             ResponseStreamReader.Close()
             HttpWResp.Close()
             Dim res As New LanveRelResponseBase
-            res = CType(Web.fromJasonString(ResponseString, res.GetType()), LanveRelResponseBase)
+            res = CType(Web.fromJsonString(ResponseString, res.GetType()), LanveRelResponseBase)
             If Not res.Result.Status Then
                 response.Result = res.Result
                 response.Result.Message = res.Result.Message
             Else
-                response = CType(Web.fromJasonString(ResponseString, response.GetType()), LanveRelResponseBase)
+                response = CType(Web.fromJsonString(ResponseString, response.GetType()), LanveRelResponseBase)
             End If
         Catch ex As Exception
             response.Result.Status = False
             response.Result.Message = "Web.SendRequest failed: " & ex.Message
         End Try
     End Sub
-    Public Shared Function toJasonString(o As Object) As String
+    Public Shared Function toJsonString(o As Object) As String
         Dim ser As New DataContractJsonSerializer(o.GetType())
         Dim m As New MemoryStream()
         ser.WriteObject(m, o)
@@ -514,7 +514,7 @@ Public Class Web
         m.Close()
         Return Encoding.UTF8.GetString(a, 0, a.Length)
     End Function
-    Public Shared Function fromJasonString(jsonString As String, type As Type) As Object
+    Public Shared Function fromJsonString(jsonString As String, type As Type) As Object
         Dim ms As New MemoryStream(Encoding.UTF8.GetBytes(jsonString))
         Dim obj As Object = New DataContractJsonSerializer(type).ReadObject(ms)
         ms.Close()

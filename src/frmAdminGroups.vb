@@ -149,6 +149,6 @@ Public Class frmAdminGroups
     End Sub
 
     Private Sub btnExport2Excel_Click(sender As Object, e As EventArgs) Handles btnExport2Excel.Click
-        Helper.toExcell(dgGrid)
+        Helper.toExcel(dgGrid)
     End Sub
 End Class

@@ -85,6 +85,6 @@ Public Class frmAdminInvoices
     End Sub
     '---------------------------------------------------------------------------------
     Private Sub btnExport2Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport2Excel.Click
-        Helper.toExcell(dgGrid)
+        Helper.toExcel(dgGrid)
     End Sub
 End Class

@@ -40,6 +40,6 @@ Public Class frmAdminMachines
     End Sub 'fillGrid
 
     Private Sub btnExport2Excel_Click(sender As Object, e As EventArgs) Handles btnExport2Excel.Click
-        Helper.toExcell(dgGrid)
+        Helper.toExcel(dgGrid)
     End Sub 'btnExport2Excel_Click
 End Class 'frmAdminMachines

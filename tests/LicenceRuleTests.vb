@@ -54,8 +54,8 @@ Public Class LicenceRuleTests
     <Fact>
     Public Sub WebSendsTheActionAndReadsTheRefusalBack()
         Dim request As New Web.LanveRelRequestGetUser(Web.EnumWebRequestAction.GET_USER.ToString, "a@example.com", "")
-        Assert.Contains("""Action"":""GET_USER""", request.toJasonString())
-        Assert.Contains("""ClientVersion"":""" & Helper.ClientVersion & """", request.toJasonString())
+        Assert.Contains("""Action"":""GET_USER""", request.toJsonString())
+        Assert.Contains("""ClientVersion"":""" & Helper.ClientVersion & """", request.toJsonString())
         Dim user As New User
         Dim result = Web.getUser("a@example.com", user)
         Assert.False(result.Status)

@@ -1,5 +1,5 @@
 ' Stand-in for Microsoft Excel's COM interop (Microsoft.Office.Interop.Excel), which cannot be had
-' here. It holds only the members Helper.toExcell calls; SaveAs writes the cells it was given to
+' here. It holds only the members Helper.toExcel calls; SaveAs writes the cells it was given to
 ' the named file as plain text, one line per row, the cells separated by tabs.
 Namespace Microsoft.Office.Interop.Excel
     Public Enum XlSaveAsAccessMode
