@@ -37,10 +37,10 @@ Partial Class LanveRel
     Friend WithEvents txtResourcesMagnitude As System.Windows.Forms.TextBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents txtResources As System.Windows.Forms.TextBox
-    Friend WithEvents mnuToolsFullShochedRunsReport As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuToolsFullShockedRunsReport As System.Windows.Forms.MenuItem
     Friend WithEvents cbOptimize As System.Windows.Forms.CheckBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txtStartingBargeningRound As System.Windows.Forms.TextBox
+    Friend WithEvents txtStartingBargainingRound As System.Windows.Forms.TextBox
     Friend WithEvents mnuLicense As System.Windows.Forms.MenuItem
     Friend WithEvents mnuLicenseLoad As System.Windows.Forms.MenuItem
     Friend WithEvents mnuLicenseView As System.Windows.Forms.MenuItem
@@ -52,7 +52,7 @@ Partial Class LanveRel
     Friend WithEvents mnuAdminViewGroups As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAdminViewUsers As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAdminViewMachines As System.Windows.Forms.MenuItem
-    Friend WithEvents mnuAdmiReporting As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAdminReporting As System.Windows.Forms.MenuItem
     Friend WithEvents mnuUserGuideDownload As System.Windows.Forms.MenuItem
     Friend WithEvents gbOptimize As System.Windows.Forms.GroupBox
     Friend WithEvents mnuToolsDownloadExcelTools As System.Windows.Forms.MenuItem
@@ -61,16 +61,16 @@ Partial Class LanveRel
     Friend WithEvents mnuHelpFAQ As System.Windows.Forms.MenuItem
     Friend WithEvents mnuHelpEULA As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAdminLicenseAnalyzer As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAdminTester As System.Windows.Forms.MenuItem
     Friend WithEvents mnuLicenseBuy As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAdminViewInvoices As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFileLogon As System.Windows.Forms.MenuItem
     Friend WithEvents mnuLicenseChangePassword As System.Windows.Forms.MenuItem
     Friend WithEvents mnuLicenseChangeEmail As System.Windows.Forms.MenuItem
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFile As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.MenuItem
     Friend WithEvents mnuHelpAboutPredictioneersGame As System.Windows.Forms.MenuItem
     Friend WithEvents Results As System.Windows.Forms.TabPage
     Friend WithEvents TabControlMain As System.Windows.Forms.TabControl
@@ -130,7 +130,7 @@ Partial Class LanveRel
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(LanveRel))
         Me.MainMenu1 = New System.Windows.Forms.MainMenu(Me.components)
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
+        Me.mnuFile = New System.Windows.Forms.MenuItem
         Me.mnuNewProject = New System.Windows.Forms.MenuItem
         Me.mnuOpenProject = New System.Windows.Forms.MenuItem
         Me.mnuLicense = New System.Windows.Forms.MenuItem
@@ -146,12 +146,12 @@ Partial Class LanveRel
         Me.mnuFileLogon = New System.Windows.Forms.MenuItem
         Me.mnuExit = New System.Windows.Forms.MenuItem
         Me.mnuRun = New System.Windows.Forms.MenuItem
-        Me.MenuItem4 = New System.Windows.Forms.MenuItem
+        Me.mnuTools = New System.Windows.Forms.MenuItem
         Me.mnuToolsDownloadExcelTools = New System.Windows.Forms.MenuItem
         Me.mnuToolsDownloadSampleTestData = New System.Windows.Forms.MenuItem
-        Me.mnuToolsFullShochedRunsReport = New System.Windows.Forms.MenuItem
+        Me.mnuToolsFullShockedRunsReport = New System.Windows.Forms.MenuItem
         Me.mnuToolsCreateDebugOutput = New System.Windows.Forms.MenuItem
-        Me.MenuItem5 = New System.Windows.Forms.MenuItem
+        Me.mnuHelp = New System.Windows.Forms.MenuItem
         Me.mnuHelpAboutPredictioneersGame = New System.Windows.Forms.MenuItem
         Me.mnuUserGuide = New System.Windows.Forms.MenuItem
         Me.mnuUserGuideDownload = New System.Windows.Forms.MenuItem
@@ -163,14 +163,14 @@ Partial Class LanveRel
         Me.mnuAdminViewUsers = New System.Windows.Forms.MenuItem
         Me.mnuAdminViewMachines = New System.Windows.Forms.MenuItem
         Me.mnuAdminViewInvoices = New System.Windows.Forms.MenuItem
-        Me.mnuAdmiReporting = New System.Windows.Forms.MenuItem
+        Me.mnuAdminReporting = New System.Windows.Forms.MenuItem
         Me.mnuAdminLicenseAnalyzer = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.mnuAdminTester = New System.Windows.Forms.MenuItem
         Me.TabControlMain = New System.Windows.Forms.TabControl
         Me.mnuGeneralInput = New System.Windows.Forms.TabPage
         Me.gbOptimize = New System.Windows.Forms.GroupBox
         Me.Label6 = New System.Windows.Forms.Label
-        Me.txtStartingBargeningRound = New System.Windows.Forms.TextBox
+        Me.txtStartingBargainingRound = New System.Windows.Forms.TextBox
         Me.cbOptimize = New System.Windows.Forms.CheckBox
         Me.gbOutputOptions = New System.Windows.Forms.GroupBox
         Me.cbCoalitionNetwork = New System.Windows.Forms.CheckBox
@@ -252,13 +252,13 @@ Partial Class LanveRel
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.mnuRun, Me.MenuItem4, Me.MenuItem5, Me.mnuAdmin})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuRun, Me.mnuTools, Me.mnuHelp, Me.mnuAdmin})
         '
-        'MenuItem1
+        'mnuFile
         '
-        Me.MenuItem1.Index = 0
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuNewProject, Me.mnuOpenProject, Me.mnuLicense, Me.mnuExit})
-        Me.MenuItem1.Text = "File"
+        Me.mnuFile.Index = 0
+        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuNewProject, Me.mnuOpenProject, Me.mnuLicense, Me.mnuExit})
+        Me.mnuFile.Text = "File"
         '
         'mnuNewProject
         '
@@ -338,11 +338,11 @@ Partial Class LanveRel
         Me.mnuRun.Index = 1
         Me.mnuRun.Text = "Run"
         '
-        'MenuItem4
+        'mnuTools
         '
-        Me.MenuItem4.Index = 2
-        Me.MenuItem4.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuToolsDownloadExcelTools, Me.mnuToolsDownloadSampleTestData, Me.mnuToolsFullShochedRunsReport, Me.mnuToolsCreateDebugOutput})
-        Me.MenuItem4.Text = "Tools"
+        Me.mnuTools.Index = 2
+        Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuToolsDownloadExcelTools, Me.mnuToolsDownloadSampleTestData, Me.mnuToolsFullShockedRunsReport, Me.mnuToolsCreateDebugOutput})
+        Me.mnuTools.Text = "Tools"
         '
         'mnuToolsDownloadExcelTools
         '
@@ -354,11 +354,11 @@ Partial Class LanveRel
         Me.mnuToolsDownloadSampleTestData.Index = 1
         Me.mnuToolsDownloadSampleTestData.Text = "Download Sample Test Sets"
         '
-        'mnuToolsFullShochedRunsReport
+        'mnuToolsFullShockedRunsReport
         '
-        Me.mnuToolsFullShochedRunsReport.Index = 2
-        Me.mnuToolsFullShochedRunsReport.Text = "Full Shocked Runs Report"
-        Me.mnuToolsFullShochedRunsReport.Visible = False
+        Me.mnuToolsFullShockedRunsReport.Index = 2
+        Me.mnuToolsFullShockedRunsReport.Text = "Full Shocked Runs Report"
+        Me.mnuToolsFullShockedRunsReport.Visible = False
         '
         'mnuToolsCreateDebugOutput
         '
@@ -366,11 +366,11 @@ Partial Class LanveRel
         Me.mnuToolsCreateDebugOutput.Text = "Create Debug Output"
         Me.mnuToolsCreateDebugOutput.Visible = False
         '
-        'MenuItem5
+        'mnuHelp
         '
-        Me.MenuItem5.Index = 3
-        Me.MenuItem5.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuHelpAboutPredictioneersGame, Me.mnuUserGuide, Me.mnuHelpFAQ, Me.mnuHelpEULA})
-        Me.MenuItem5.Text = "Help"
+        Me.mnuHelp.Index = 3
+        Me.mnuHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuHelpAboutPredictioneersGame, Me.mnuUserGuide, Me.mnuHelpFAQ, Me.mnuHelpEULA})
+        Me.mnuHelp.Text = "Help"
         '
         'mnuHelpAboutPredictioneersGame
         '
@@ -406,7 +406,7 @@ Partial Class LanveRel
         'mnuAdmin
         '
         Me.mnuAdmin.Index = 4
-        Me.mnuAdmin.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAdminViewGroups, Me.mnuAdminViewUsers, Me.mnuAdminViewMachines, Me.mnuAdminViewInvoices, Me.mnuAdmiReporting, Me.mnuAdminLicenseAnalyzer, Me.MenuItem2})
+        Me.mnuAdmin.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAdminViewGroups, Me.mnuAdminViewUsers, Me.mnuAdminViewMachines, Me.mnuAdminViewInvoices, Me.mnuAdminReporting, Me.mnuAdminLicenseAnalyzer, Me.mnuAdminTester})
         Me.mnuAdmin.Text = "Admin"
         Me.mnuAdmin.Visible = False
         '
@@ -430,21 +430,21 @@ Partial Class LanveRel
         Me.mnuAdminViewInvoices.Index = 3
         Me.mnuAdminViewInvoices.Text = "View Invoices"
         '
-        'mnuAdmiReporting
+        'mnuAdminReporting
         '
-        Me.mnuAdmiReporting.Index = 4
-        Me.mnuAdmiReporting.Text = "Reporting"
+        Me.mnuAdminReporting.Index = 4
+        Me.mnuAdminReporting.Text = "Reporting"
         '
         'mnuAdminLicenseAnalyzer
         '
         Me.mnuAdminLicenseAnalyzer.Index = 5
         Me.mnuAdminLicenseAnalyzer.Text = "License Analyzer"
         '
-        'MenuItem2
+        'mnuAdminTester
         '
-        Me.MenuItem2.Index = 6
-        Me.MenuItem2.Text = "Tester"
-        Me.MenuItem2.Visible = False
+        Me.mnuAdminTester.Index = 6
+        Me.mnuAdminTester.Text = "Tester"
+        Me.mnuAdminTester.Visible = False
         '
         'TabControlMain
         '
@@ -489,7 +489,7 @@ Partial Class LanveRel
         'gbOptimize
         '
         Me.gbOptimize.Controls.Add(Me.Label6)
-        Me.gbOptimize.Controls.Add(Me.txtStartingBargeningRound)
+        Me.gbOptimize.Controls.Add(Me.txtStartingBargainingRound)
         Me.gbOptimize.Controls.Add(Me.cbOptimize)
         Me.gbOptimize.Location = New System.Drawing.Point(235, 92)
         Me.gbOptimize.Name = "gbOptimize"
@@ -507,12 +507,12 @@ Partial Class LanveRel
         Me.Label6.TabIndex = 40
         Me.Label6.Text = "Starting with Round #:"
         '
-        'txtStartingBargeningRound
+        'txtStartingBargainingRound
         '
-        Me.txtStartingBargeningRound.Location = New System.Drawing.Point(200, 12)
-        Me.txtStartingBargeningRound.Name = "txtStartingBargeningRound"
-        Me.txtStartingBargeningRound.Size = New System.Drawing.Size(57, 20)
-        Me.txtStartingBargeningRound.TabIndex = 41
+        Me.txtStartingBargainingRound.Location = New System.Drawing.Point(200, 12)
+        Me.txtStartingBargainingRound.Name = "txtStartingBargainingRound"
+        Me.txtStartingBargainingRound.Size = New System.Drawing.Size(57, 20)
+        Me.txtStartingBargainingRound.TabIndex = 41
         '
         'cbOptimize
         '

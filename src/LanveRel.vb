@@ -197,8 +197,8 @@ Public Class LanveRel
         txtProjectID.Text = projData.ID
         txtProjectName.Text = projData.name
         txtNumberBargainingRounds.Text = projData.maxBargainingRounds.ToString
-        txtStartingBargeningRound.Text = ""
-        txtStartingBargeningRound.Enabled = False
+        txtStartingBargainingRound.Text = ""
+        txtStartingBargainingRound.Enabled = False
         cbOptimize.Checked = False
         txtNumberShockedRounds.Text = projData.maxShockedRounds.ToString
 
@@ -253,8 +253,8 @@ Public Class LanveRel
         projData.maxBargainingRounds = CInt(Val(txtNumberBargainingRounds.Text))
         ' Reset to 0 first. A value of 0 is what ValidateUserEntries reads as "optimize not used".
         projData.optimizationStartBargainingRound = 0
-        If cbOptimize.Checked And (txtStartingBargeningRound.TextLength > 0) Then
-            projData.optimizationStartBargainingRound = CInt(Val(txtStartingBargeningRound.Text))
+        If cbOptimize.Checked And (txtStartingBargainingRound.TextLength > 0) Then
+            projData.optimizationStartBargainingRound = CInt(Val(txtStartingBargainingRound.Text))
         End If
         projData.maxShockedRounds = CInt(Val(txtNumberShockedRounds.Text))
 
@@ -275,7 +275,7 @@ Public Class LanveRel
         projData.ToggleSalience = (cbSalience.CheckState <> 0)
         projData.BayesianUpdatingOutput = (cbBayesianUpdating.CheckState <> 0)
         projData.CoalitionNetworkOutput = (cbCoalitionNetwork.CheckState <> 0)
-        projData.fullShockRunReport = mnuToolsFullShochedRunsReport.Checked
+        projData.fullShockRunReport = mnuToolsFullShockedRunsReport.Checked
         projData.toggleDebug = mnuToolsCreateDebugOutput.Checked
 
         ' When none of the three boxes is checked, fixedPositionOption keeps its previous value.
@@ -535,7 +535,7 @@ Public Class LanveRel
     Private Sub txtNumberBargainingRounds_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNumberBargainingRounds.KeyPress
         CheckIntegerEntry(sender, e)
     End Sub
-    Private Sub tbStartingRound_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStartingBargeningRound.KeyPress
+    Private Sub txtStartingBargainingRound_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStartingBargainingRound.KeyPress
         CheckIntegerEntry(sender, e)
     End Sub
 
@@ -627,8 +627,8 @@ Public Class LanveRel
         ProjectData.maxShockedRounds = CInt(Val(txtNumberShockedRounds.Text))
 
         If cbOptimize.Checked Then
-            ProjectData.optimizationStartBargainingRound = CInt(Val(txtStartingBargeningRound.Text))
-            errorMsg = errorMsg & checkNumericField(txtStartingBargeningRound.Text, 1, ProjectData.maxBargainingRounds, "Optimization Start Bargaining Roundmust be between 1 and " & ProjectData.maxBargainingRounds.ToString)
+            ProjectData.optimizationStartBargainingRound = CInt(Val(txtStartingBargainingRound.Text))
+            errorMsg = errorMsg & checkNumericField(txtStartingBargainingRound.Text, 1, ProjectData.maxBargainingRounds, "Optimization Start Bargaining Roundmust be between 1 and " & ProjectData.maxBargainingRounds.ToString)
         End If
 
         errorMsg = errorMsg & checkNumericField(txtSalience.Text, 0, 100, "Salience Shocks must be greater than 0 and less than 100.")
@@ -852,7 +852,7 @@ Public Class LanveRel
             projData.originalPlayerData = playerData
         End If
     End Sub
-    Private Sub MenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsCreateDebugOutput.Click
+    Private Sub mnuToolsCreateDebugOutput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsCreateDebugOutput.Click
         mnuToolsCreateDebugOutput.Checked = Not mnuToolsCreateDebugOutput.Checked
     End Sub
 
@@ -868,7 +868,7 @@ Public Class LanveRel
     ''' This handler, not mnuOpenProject_Click, is the one wired to the Open Project menu, and it
     ''' imports through OpenRProject.
     ''' </summary>
-    Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenProject.Click
+    Private Sub mnuOpenRProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenProject.Click
 
         Dim projData As ProjectData = ProjectData.getInstance()
         ' Reset before the import, so a previous project's shocked-run count is not kept unless
@@ -1001,11 +1001,11 @@ Public Class LanveRel
     End Sub
 
 
-    Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsFullShochedRunsReport.Click
-        mnuToolsFullShochedRunsReport.Checked = Not mnuToolsFullShochedRunsReport.Checked
+    Private Sub mnuToolsFullShockedRunsReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsFullShockedRunsReport.Click
+        mnuToolsFullShockedRunsReport.Checked = Not mnuToolsFullShockedRunsReport.Checked
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+    Private Sub mnuTools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTools.Click
         ProjectData.testRepeatableRandomNumbers = True
 
     End Sub
@@ -1016,11 +1016,11 @@ Public Class LanveRel
     ''' </summary>
     Private Sub cbOptimize_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbOptimize.CheckedChanged
         If cbOptimize.Checked Then
-            txtStartingBargeningRound.Enabled = True
-            txtStartingBargeningRound.Text = "1"
+            txtStartingBargainingRound.Enabled = True
+            txtStartingBargainingRound.Text = "1"
         Else
-            txtStartingBargeningRound.Enabled = False
-            txtStartingBargeningRound.Text = ""
+            txtStartingBargainingRound.Enabled = False
+            txtStartingBargainingRound.Text = ""
         End If
     End Sub
 
@@ -1130,16 +1130,16 @@ Public Class LanveRel
         frm.Dispose()
     End Sub
 
-    Private Sub mnuGetFromServe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGetFromServer.Click
+    Private Sub mnuGetFromServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGetFromServer.Click
         Dim glic As New frmGetLicense(Web.EnumWebRequestAction.LICENSE_GET)
-        Dim resultcontine As Boolean = False
+        Dim continueToRegistration As Boolean = False
         If glic.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            resultcontine = glic.Continue2Registration
+            continueToRegistration = glic.Continue2Registration
         End If
         glic.Dispose()
         ' If the dialog asks to continue to registration, the register flow runs. Afterwards menus
         ' and fields are refreshed from the registry.
-        If resultcontine Then
+        If continueToRegistration Then
             mnuRegister_Click(Nothing, Nothing)
         End If
         toggleMenuItems()
@@ -1240,7 +1240,7 @@ Public Class LanveRel
         frm.Dispose()
 
     End Sub
-    Private Sub mnuAdmiReporting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAdmiReporting.Click
+    Private Sub mnuAdminReporting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAdminReporting.Click
         If Not checkInternetConnection() Then
             Return
         End If
@@ -1310,7 +1310,7 @@ Public Class LanveRel
 
     End Sub
 
-    Private Sub nmuLicenseValidate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenseValidate.Click
+    Private Sub mnuLicenseValidate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenseValidate.Click
         If Not checkInternetConnection() Then
             Return
         End If
@@ -1342,15 +1342,15 @@ Public Class LanveRel
     ''' </summary>
     Public Function logon() As Boolean
         Dim frm As New frmLogon
-        Dim resultcontine As Boolean = False
+        Dim continueToRegistration As Boolean = False
         If frm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            resultcontine = frm.Continue2Registration
+            continueToRegistration = frm.Continue2Registration
         Else
             frm.Dispose()
             Return False
         End If
         frm.Dispose()
-        If resultcontine Then
+        If continueToRegistration Then
             mnuRegister_Click(Nothing, Nothing)
         Else
             Dim errres As New LanveRelResult(True, "You succesfully logged on, thank you.")
@@ -1406,7 +1406,7 @@ Public Class LanveRel
         logon()
     End Sub
 
-    Private Sub mnuFileChangePassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenseChangePassword.Click
+    Private Sub mnuLicenseChangePassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenseChangePassword.Click
         If Not checkInternetConnection() Then
             Return
         End If
@@ -1418,7 +1418,7 @@ Public Class LanveRel
     End Sub
 
 
-    Private Sub mnuChangeEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenseChangeEmail.Click
+    Private Sub mnuLicenseChangeEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLicenseChangeEmail.Click
         If Not checkInternetConnection() Then
             Return
         End If
@@ -1504,7 +1504,7 @@ Public Class LanveRel
     End Function
 
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+    Private Sub mnuAdminTester_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAdminTester.Click
         Dim frm As New frmEULA
         frm.ShowDialog(Me)
         frm.Dispose()

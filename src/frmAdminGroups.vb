@@ -6,7 +6,7 @@ Public Class frmAdminGroups
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Dim gridLockedForUpdate As Boolean = False
 
-    Private Sub frmAminGroups_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmAdminGroups_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.CenterToParent()
         Dim list As Array = System.Enum.GetValues(GetType(Helper.EnumStatus))
         For Each enumValue As Helper.EnumStatus In list

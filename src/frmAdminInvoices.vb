@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class frmAdminInvoices
     '---------------------------------------------------------------------------------
-    Private Sub frmAminGroups_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAdminInvoices_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToParent()
 
         Dim ar As Array = [Enum].GetValues(GetType(Helper.EnumInvoiceStatus))

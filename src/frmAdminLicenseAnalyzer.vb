@@ -66,11 +66,11 @@ Public Class frmAdminLicenseAnalyzer
         Dim textKey As String = txtEncryptedKey.Text
         ' Empty box is skipped, so leaving it blank shows no error.
         If (textKey.Length > 0) Then
-            decriptKeyAndPopulateGUI(textKey)
+            decryptKeyAndPopulateGUI(textKey)
         End If
     End Sub
 
-    Private Sub decriptKeyAndPopulateGUI(ByVal encryptedKey As String)
+    Private Sub decryptKeyAndPopulateGUI(ByVal encryptedKey As String)
         Try
 
             Dim decryptedString As String = Helper.DecryptAES(encryptedKey)

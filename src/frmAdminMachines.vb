@@ -1,5 +1,5 @@
 Public Class frmAdminMachines
-    Private Sub frmAminMachines_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmAdminMachines_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CenterToParent()
         Dim actionValues As Array = [Enum].GetValues(GetType(Helper.EnumStatus))
         For Each value As Helper.EnumStatus In actionValues
@@ -9,7 +9,7 @@ Public Class frmAdminMachines
         ' Defaults to the last value declared in Helper.EnumStatus, so reordering that enum
         ' changes the initial filter.
         cbGroupCourseStatus.SelectedIndex = actionValues.Length - 1
-    End Sub 'frmAminMachines_Load
+    End Sub 'frmAdminMachines_Load
 
     Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         Dim email As String = txtEmail.Text

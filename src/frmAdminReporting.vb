@@ -19,7 +19,7 @@ Public Class frmAdminReporting
         FullUsersAll
     End Enum
 
-    Private Sub frmAminReporting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAdminReporting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CenterToParent()
         ' Items follow the enum's declared order, so index 0 selects ActiveGroupsRunStatistics and
         ' Refresh always has a report name.

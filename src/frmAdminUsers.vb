@@ -6,7 +6,7 @@ Public Class frmAdminUsers
 
     Private gridLockedForUpdate As Boolean = False
 
-    Private Sub frmAminGroups_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmAdminUsers_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.CenterToParent()
 
         For Each value As EnumStatus In [Enum].GetValues(GetType(EnumStatus))

@@ -238,7 +238,7 @@ Public Class frmGetLicense
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
-    Private Sub fromGetLicense_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub frmGetLicense_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If runtime IsNot Nothing Then
             If Control.ModifierKeys = Keys.Alt And e.KeyChar = "v"c Then
                 e.Handled = True

@@ -7,7 +7,7 @@ Public Class frmNewSingleEntry
     Private varType As String
     Public var1 As String = ""
 
-    Private Sub frmNewDoubleEntry_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmNewSingleEntry_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.CenterToParent()
     End Sub
 

@@ -380,7 +380,7 @@ Public Class frmRegistration
         End If
     End Sub
 
-    Private Sub btnRegister_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegister.Click
+    Private Sub btnRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegister.Click
         ' The caption picks the action. "Register" comes from the designer, and "Buy License"
         ' switches the button to Pay, so changing either text changes behaviour.
         If btnRegister.Text = "Register" Then

@@ -39,7 +39,7 @@ Public Class AdminTests
                        Tuple.Create("mnuAdminViewUsers_Click", GetType(frmAdminUsers), "GET_USERS"),
                        Tuple.Create("mnuAdminViewMachines_Click", GetType(frmAdminMachines), "GET_MACHINES"),
                        Tuple.Create("mnuAdminViewInvoices_Click", GetType(frmAdminInvoices), "GET_INVOICES"),
-                       Tuple.Create("mnuAdmiReporting_Click", GetType(frmAdminReporting), "GET_REPORTS")}
+                       Tuple.Create("mnuAdminReporting_Click", GetType(frmAdminReporting), "GET_REPORTS")}
         For Each screen In screens
             Dim filters As Integer = 0
             OpenScreen(screen.Item1, screen.Item2, Sub(f)
@@ -132,10 +132,10 @@ Public Class AdminTests
 
     <Fact>
     Public Sub ReportingEmailsAndTesterShowsTheEula()
-        OpenScreen("mnuAdmiReporting_Click", GetType(frmAdminReporting), Sub(f) DirectCast(f, frmAdminReporting).btnEmailToMe.PerformClick())
+        OpenScreen("mnuAdminReporting_Click", GetType(frmAdminReporting), Sub(f) DirectCast(f, frmAdminReporting).btnEmailToMe.PerformClick())
         Assert.Equal("Failed to send email." & vbCrLf & "The licence server stand-in refuses EXECUTE_FUNCTION.", driver.Messages.Last())
         Dim eula As String = Nothing
-        OpenScreen("MenuItem2_Click", GetType(frmEULA), Sub(f) eula = DirectCast(f, frmEULA).txtEULA.Text)
+        OpenScreen("mnuAdminTester_Click", GetType(frmEULA), Sub(f) eula = DirectCast(f, frmEULA).txtEULA.Text)
         Assert.Contains("End User License Agreement", eula)
     End Sub
     <Fact>

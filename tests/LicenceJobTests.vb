@@ -73,7 +73,7 @@ Public Class LicenceJobTests
 
     <Fact>
     Public Sub MenusBehindTheLogonStopAtItsRefusal()
-        For Each handler In {"nmuLicenseValidate_Click", "mnuLicenseLoad_Click", "mnuLicenseBuy_Click", "mnuFileChangePassword_Click", "mnuChangeEmail_Click"}
+        For Each handler In {"mnuLicenseValidate_Click", "mnuLicenseLoad_Click", "mnuLicenseBuy_Click", "mnuLicenseChangePassword_Click", "mnuLicenseChangeEmail_Click"}
             Dim shown = LogonWith("someone@example.com", "secret")
             FormDriver.Invoke(main, handler, Nothing, EventArgs.Empty)
             Assert.Contains("refuses GET_USER", shown.Single())

@@ -53,7 +53,7 @@ Public Class ProjectRuleTests
         main.txtProjectName.Text = ""
         main.txtNumberShockedRounds.Text = ""
         main.cbOptimize.Checked = True
-        main.txtStartingBargeningRound.Text = "20"
+        main.txtStartingBargainingRound.Text = "20"
         ' A row the user adds with only a name.
         DirectCast(main.PlayersDataGrid.DataSource, DataTable).Rows.Add("G2", "B")
         ' The rounds boxes take whole numbers only.

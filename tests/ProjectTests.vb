@@ -154,9 +154,9 @@ Public Class ProjectTests
         main.txtNumberShockedRounds.Text = "3"
         main.txtPosition.Text = "50"
         main.txtPositionMagnitude.Text = "30"
-        main.MenuItem4.PerformClick()
+        main.mnuTools.PerformClick()
         main.mnuToolsCreateDebugOutput.PerformClick()
-        main.mnuToolsFullShochedRunsReport.PerformClick()
+        main.mnuToolsFullShockedRunsReport.PerformClick()
         Dim shocks As New List(Of String())
         For i = 1 To 2
             Assert.True(FormDriver.RunBehindLicenceCheck(main), String.Join("|", driver.Messages))
