@@ -269,12 +269,12 @@ Public Class LanveRel
         Double.TryParse(txtFlexibilityMagnitude.Text, projData.probabilityShocksMagnitude(ProjectData.FLEXIBILITY))
         Double.TryParse(txtPositionMagnitude.Text, projData.probabilityShocksMagnitude(ProjectData.POSITION))
 
-        ' CheckState.Unchecked is 0, so both Checked and Indeterminate count as on.
-        projData.Networker = (cbAnalyzeNetworking.CheckState <> 0)
-        projData.ToggleInfluence = (cbResource.CheckState <> 0)
-        projData.ToggleSalience = (cbSalience.CheckState <> 0)
-        projData.BayesianUpdatingOutput = (cbBayesianUpdating.CheckState <> 0)
-        projData.CoalitionNetworkOutput = (cbCoalitionNetwork.CheckState <> 0)
+        ' Both Checked and Indeterminate count as on.
+        projData.Networker = (cbAnalyzeNetworking.CheckState <> CheckState.Unchecked)
+        projData.ToggleInfluence = (cbResource.CheckState <> CheckState.Unchecked)
+        projData.ToggleSalience = (cbSalience.CheckState <> CheckState.Unchecked)
+        projData.BayesianUpdatingOutput = (cbBayesianUpdating.CheckState <> CheckState.Unchecked)
+        projData.CoalitionNetworkOutput = (cbCoalitionNetwork.CheckState <> CheckState.Unchecked)
         projData.fullShockRunReport = mnuToolsFullShockedRunsReport.Checked
         projData.toggleDebug = mnuToolsCreateDebugOutput.Checked
 
@@ -546,7 +546,7 @@ Public Class LanveRel
     ''' </summary>
     Private Sub CheckNumericEntry(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim keyEntry As Boolean = False
-        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar.Equals(".") Or e.KeyChar.Equals(ChrW(Keys.Back)) Or e.KeyChar.Equals(ChrW(127)) Or e.KeyChar.Equals("."c) Then
+        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar.Equals(ChrW(Keys.Back)) Or e.KeyChar.Equals(ChrW(127)) Or e.KeyChar.Equals("."c) Then
             keyEntry = True
         Else
             keyEntry = False
@@ -1322,7 +1322,6 @@ Public Class LanveRel
             Return
         End If
         Me.Cursor = Cursors.WaitCursor
-        Dim gid As Integer = Helper.user.ID
         Dim ld As LicenseBase = New LicenseBase
         ld.readFromRegistry()
         Dim response As LanveRelResult = Web.validateLicenseOnServer(ld)

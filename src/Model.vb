@@ -10,7 +10,8 @@ Imports System.Text.RegularExpressions
 Public Class Model
     ''' <summary>
     ''' ProjectData.fixedPositionOption: which of the players' data may move for actors without a
-    ''' fixed position. process lets positions move for 0 or 2 and flexibility for 1 or 2.
+    ''' fixed position. process lets positions move for POSITION or BOTH and flexibility for
+    ''' FLEXIBILITY or BOTH.
     ''' </summary>
     Public Enum FixType
         FIXTYPE_POSITION = 0
@@ -188,7 +189,7 @@ Public Class Model
         Dim i As Integer, j As Integer, k As Integer
         ' There is one row per actor, and the columns follow the index constants iRes to
         ' iOptimize.
-        Dim data(nm1, 7) As Double
+        Dim data(nm1, iOptimize) As Double
         Dim position(nm1) As Double
         Dim flexibility(nm1) As Double
         Dim currentPosition(nm1) As Double
@@ -1678,9 +1679,10 @@ Public Class Model
                 Next
 
                 For i = 0 To nm1
-                    ' fixedPositionOption 1 or 2 lets flexibility move, and 0 or 2 lets
-                    ' positions move. Actors with a fixed position keep both.
-                    If fixedPosition(i).Equals(0) AndAlso (ProjectData.fixedPositionOption.Equals(1) Or ProjectData.fixedPositionOption.Equals(2)) Then
+                    ' FIXTYPE_FLEXIBILITY or FIXTYPE_BOTH lets flexibility move, and
+                    ' FIXTYPE_POSITION or FIXTYPE_BOTH lets positions move. Actors with a fixed
+                    ' position keep both.
+                    If fixedPosition(i).Equals(0) AndAlso (ProjectData.fixedPositionOption = FixType.FIXTYPE_FLEXIBILITY Or ProjectData.fixedPositionOption = FixType.FIXTYPE_BOTH) Then
                         ' The net change is f * (limit2 - limit) / (2 * nm1). Example: f = 50,
                         ' nm1 = 4, limit 2 and limit2 0 give 50 * (1 - 2/8) = 37.5. The result
                         ' is capped at 100. limit never exceeds nm1, so it stays at or above
@@ -1816,7 +1818,7 @@ Public Class Model
                 ' new positions from the credible proposals
                 Dim newPosition(nm1) As Double
                 For j = 0 To nm1
-                    If fixedPosition(j).Equals(0) AndAlso (ProjectData.fixedPositionOption.Equals(0) Or ProjectData.fixedPositionOption.Equals(2)) Then
+                    If fixedPosition(j).Equals(0) AndAlso (ProjectData.fixedPositionOption = FixType.FIXTYPE_POSITION Or ProjectData.fixedPositionOption = FixType.FIXTYPE_BOTH) Then
                         ' The new position is the mean of the credible proposals made to j,
                         ' weighted by the accepted flags (1 accepted, 0 not). It is clamped to
                         ' the input range, not the current one.

@@ -45,7 +45,7 @@ Public Class ProjectData
     Public Shared ToggleSalience As Boolean = True 'corresponds to "UseContextualSalience" ToggleSalience.BooleanValue
     Public Shared BayesianUpdatingOutput As Boolean = False
     Public Shared CoalitionNetworkOutput As Boolean = False
-    Public Shared fixedPositionOption As Integer = 2
+    Public Shared fixedPositionOption As Integer = Model.FixType.FIXTYPE_BOTH
 
     Public Shared outputFileOne As String = Nothing
     Public Shared outputFileTwo As String = Nothing
@@ -189,7 +189,7 @@ Public Class ProjectData
         ToggleSalience = True
         BayesianUpdatingOutput = False
         CoalitionNetworkOutput = False
-        fixedPositionOption = 2
+        fixedPositionOption = Model.FixType.FIXTYPE_BOTH
         optimizationStartBargainingRound = 0
         ' End of setting default modes
 
@@ -408,7 +408,7 @@ Public Class ProjectData
         ToggleInfluence = True 'corresponds to "UseFlowBasedInfluence"  ToggleInfluence.BooleanValue
         ToggleSalience = True 'corresponds to "UseContextualSalience" ToggleSalience.BooleanValue
         BayesianUpdatingOutput = True
-        fixedPositionOption = 2
+        fixedPositionOption = Model.FixType.FIXTYPE_BOTH
         CoalitionNetworkOutput = Networker
 
         Dim line As String
@@ -416,7 +416,7 @@ Public Class ProjectData
         Dim defaultNumCol = 10
         Dim mandatoryNumCol = 5
         count = 0
-        Dim dataAray As New ArrayList
+        Dim dataArray As New ArrayList
         Dim tokens() As String = Nothing
         Dim numCol As Integer = 0
         Do
@@ -480,7 +480,7 @@ Public Class ProjectData
                 p.optimize = tokens(9)
             End If
 
-            dataAray.Add(p)
+            dataArray.Add(p)
         Loop
         infile.Close()
         ' numCol holds the count of the last line examined. A file with only a header leaves it at
@@ -491,17 +491,17 @@ Public Class ProjectData
             infile.Close()
             If answer.Equals(MsgBoxResult.Cancel) Then
                 originalPlayerData = Nothing
-                dataAray = Nothing
+                dataArray = Nothing
                 Return False
             End If
         End If
         ' With no players, False is returned and originalPlayerData is left unchanged unless
         ' Cancel cleared it.
-        If dataAray.Count <= 0 Then
+        If dataArray.Count <= 0 Then
             Return False
         End If
-        originalPlayerData = Array.CreateInstance(GetType(Player), dataAray.Count)
-        Dim e As IEnumerator = dataAray.GetEnumerator
+        originalPlayerData = Array.CreateInstance(GetType(Player), dataArray.Count)
+        Dim e As IEnumerator = dataArray.GetEnumerator
         Dim t As Integer = 0
         While (e.MoveNext)
             Dim p As Player = DirectCast(e.Current, Player)
@@ -509,7 +509,7 @@ Public Class ProjectData
             t += 1
         End While
         dirty = False
-        dataAray = Nothing
+        dataArray = Nothing
         Return True
     End Function
     ''' <summary>
