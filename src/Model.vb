@@ -626,14 +626,14 @@ Public Class Model
                 denominator = Nothing
 
                 ' status quo utility
-                Dim SQmd1(nm1) As Double
+                Dim statusQuoLoss(nm1) As Double
                 For i = 0 To nm1
                     ' The status quo loss grows with the distance from the weighted mean as a
                     ' share of the range, squared and then raised to salience / 100. Example:
                     ' position 0, mean 50, range 100 and salience 50 give 0.25 ^ 0.5 = 0.5.
                     termA = ((meanPos - data(i, iPos)) / range) ^ 2
                     termB = data(i, iSal) / 100
-                    SQmd1(i) = termA ^ termB
+                    statusQuoLoss(i) = termA ^ termB
                 Next
 
                 For i = 0 To nm1
@@ -664,7 +664,7 @@ Public Class Model
                     rDebug.WriteLine("Round " & (iRound + 1).ToString & " Checkpoint 5==========================")
                     rDebug.WriteLine("MeanWt " & meanPos.ToString)
                     rDebug.WriteLine("MedianWt " & medianPos.ToString)
-                    rDebug.WriteArray("USQmd1u", SQmd1)
+                    rDebug.WriteArray("USQmd1u", statusQuoLoss)
                     rDebug.WriteArray("AcqAB", acqAB)
                     rDebug.WriteArray("Nego", nego)
                     rDebug.WriteArray("p", cumulativePct)
@@ -763,10 +763,10 @@ Public Class Model
 
                 For i = 0 To nm1
                     For j = 0 To nm1
-                        ' sqA(i, j) and sqB(i, j) both end up as -SQmd1(i), so either one can
-                        ' be used to detect the status quo outcome.
-                        sqA(i, j) = -1 * SQmd1(i)
-                        sqB(j, i) = -1 * SQmd1(j)
+                        ' sqA(i, j) and sqB(i, j) both end up as -statusQuoLoss(i), so either one
+                        ' can be used to detect the status quo outcome.
+                        sqA(i, j) = -1 * statusQuoLoss(i)
+                        sqB(j, i) = -1 * statusQuoLoss(j)
 
                         ' a looped division may cause a divide by zero
                         If Double.IsNaN(retaliateA(i, j)) Then

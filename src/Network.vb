@@ -7,13 +7,13 @@ Module Network
     Sub Networker(ByRef CDUtility As Double(,), ByRef data As Double(,), playerNames As String(), ByVal iRound As Integer, Rounds As Integer, ByRef rDebug As Reporter, Debug As Boolean, ByRef Networks As Double(,), ByRef Bonds As Double(,), ByRef W As Double(,), ByRef coalition As String(,))
         Dim c As Integer = CDUtility.GetUpperBound(0)
         Dim i, n, m As Integer
-        Dim abcd(c, c) As Integer
+        Dim topChoice(c, c) As Integer
         Dim Bonds2(c, c) As Integer
         Dim cluster(c, c) As Integer
         Dim cluster2(c, c) As Integer
         Dim cluster3(c, c) As Integer
         Dim cluster4(c, c) As Integer
-        Dim y2(c), y1(c), y(c), c1b(c), l3(c), y4(c), y12(c) As Double
+        Dim individualCohesion(c), networkCohesion(c), y(c), c1b(c), networkPermeability(c), individualPermeability(c), links(c) As Double
         Dim ww(c) As Integer
         Dim C1 As Integer
         Dim t1, t2 As Double
@@ -31,11 +31,11 @@ Module Network
                 maxi = Max(GetRow(CDUtility, n))
                 ' Exact equality is used, so ties in a row mark every tied column as a top choice.
                 If maxi.Equals(CDUtility(n, i)) Then
-                    abcd(n, i) = 1
+                    topChoice(n, i) = 1
                 Else
-                    abcd(n, i) = 0
+                    topChoice(n, i) = 0
                 End If
-                If Not abcd(n, i).Equals(0) Or Not abcd(i, n).Equals(0) Then
+                If Not topChoice(n, i).Equals(0) Or Not topChoice(i, n).Equals(0) Then
                     ' Stores n+1 rather than 1 so the cell carries the 1-based partner label.
                     Bonds2(i, n) = n + 1
                 End If
@@ -99,9 +99,9 @@ Module Network
             For n = 0 To c
                 For m = 0 To c
                     If cluster4(m, n).Equals(ww(i)) Then
-                        y1(i) = y1(i) + CDUtility(m, n)
+                        networkCohesion(i) = networkCohesion(i) + CDUtility(m, n)
                         y(i) = y(i) + 1
-                        y2(m) = CDUtility(m, n) + y2(m)
+                        individualCohesion(m) = CDUtility(m, n) + individualCohesion(m)
                     End If
                 Next
             Next
@@ -123,19 +123,19 @@ Module Network
             If Not y0(i).Equals(0) Then
                 ' Utility to actors outside the group, spread over those actors. With 5 actors
                 ' (c=4) and a group of 3, t2 = 4 - 2 = 2.
-                t1 = ysum(i) - y2(i) - 1
+                t1 = ysum(i) - individualCohesion(i) - 1
                 t2 = c - (y0(i) / B0(i) - 1)
-                y4(i) = t1 / t2
+                individualPermeability(i) = t1 / t2
             Else
                 ' An ungrouped actor spreads all non-self utility over the other c actors.
                 t1 = ysum(i) - 1
                 t2 = c
             End If
-            y4(i) = t1 / t2
+            individualPermeability(i) = t1 / t2
             ' A 0/0 division gives NaN, which is reported as 0. A nonzero value over zero stays
             ' infinite.
-            If Double.IsNaN(y4(i)) Then
-                y4(i) = 0
+            If Double.IsNaN(individualPermeability(i)) Then
+                individualPermeability(i) = 0
             End If
         Next i
 
@@ -152,56 +152,56 @@ Module Network
             For n = 0 To c
                 For m = 0 To c
                     If Not m.Equals(n) And B0(m).Equals(B0(n)) And B0(m).Equals(ww(i)) Then
-                        l3(i) = l3(i) + c1b(m)
+                        networkPermeability(i) = networkPermeability(i) + c1b(m)
                     End If
                 Next m
             Next n
         Next i
 
         For i = 0 To c
-            If Not y1(i).Equals(0) Then
-                y1(i) = y1(i) / y(i)
+            If Not networkCohesion(i).Equals(0) Then
+                networkCohesion(i) = networkCohesion(i) / y(i)
             Else
-                y1(i) = 0
+                networkCohesion(i) = 0
             End If
-            If Not y2(i).Equals(0) Then
+            If Not individualCohesion(i).Equals(0) Then
                 ' Own-group utility excluding self, averaged over the other members. A group of 3
                 ' divides by 2.
-                y2(i) = (y2(i) - 1) / (y0(i) / B0(i) - 1)
+                individualCohesion(i) = (individualCohesion(i) - 1) / (y0(i) / B0(i) - 1)
             Else
-                y2(i) = 0
+                individualCohesion(i) = 0
             End If
             If Not y0(i).Equals(0) Then
                 ' With c=4 and y=9 cells, the divisor is 5*3 - 9 = 6.
-                l3(i) = l3(i) / ((c + 1) * y(i) ^ 0.5 - y(i))
+                networkPermeability(i) = networkPermeability(i) / ((c + 1) * y(i) ^ 0.5 - y(i))
             Else
-                l3(i) = (ysum(i) - 1) / c
+                networkPermeability(i) = (ysum(i) - 1) / c
             End If
-            If Double.IsNaN(y1(i)) Then
-                y1(i) = 0
+            If Double.IsNaN(networkCohesion(i)) Then
+                networkCohesion(i) = 0
             End If
-            If Double.IsNaN(l3(i)) Then
-                l3(i) = 0
+            If Double.IsNaN(networkPermeability(i)) Then
+                networkPermeability(i) = 0
             End If
-            If Double.IsNaN(y2(i)) Then
-                y2(i) = 0
+            If Double.IsNaN(individualCohesion(i)) Then
+                individualCohesion(i) = 0
             End If
         Next
 
         If Debug Then
             rDebug.WriteLine("Checkpoint 21 (Network) ==========================")
             rDebug.WriteArray("Bonds2", Bonds2, Nothing, Nothing, Integer.MinValue)
-            rDebug.WriteArray("abcd", abcd, Nothing, Nothing, Integer.MinValue)
+            rDebug.WriteArray("abcd", topChoice, Nothing, Nothing, Integer.MinValue)
             rDebug.WriteArray("cluster", cluster, Nothing, Nothing, Integer.MinValue)
             rDebug.WriteArray("cluster2", cluster2, Nothing, Nothing, Integer.MinValue)
             rDebug.WriteArray("cluster3", cluster3, Nothing, Nothing, Integer.MinValue)
             rDebug.WriteArray("CDUtility", CDUtility, Nothing, Nothing, Double.MinValue, "None")
             rDebug.WriteArray("cluster4", cluster4, Nothing, Nothing, Integer.MinValue)
             rDebug.WriteArray("y", c1b, Nothing, Nothing)
-            rDebug.WriteArray("networkcohesion", y1, Nothing, Nothing)
-            rDebug.WriteArray("individualcohesion", y2, Nothing, Nothing)
-            rDebug.WriteArray("individualpermeability", y4, Nothing, Nothing)
-            rDebug.WriteArray("networkpermeability", l3, Nothing, Nothing)
+            rDebug.WriteArray("networkcohesion", networkCohesion, Nothing, Nothing)
+            rDebug.WriteArray("individualcohesion", individualCohesion, Nothing, Nothing)
+            rDebug.WriteArray("individualpermeability", individualPermeability, Nothing, Nothing)
+            rDebug.WriteArray("networkpermeability", networkPermeability, Nothing, Nothing)
         End If
 
         ' Columns: 0 group id, 1 bond count, 2 network cohesion, 3 network permeability, 4
@@ -214,25 +214,25 @@ Module Network
             For n = 0 To c
                 ' A bond is 1 when either actor has the other as a top choice. Cells are set and
                 ' never cleared.
-                If abcd(n, i).Equals(1) Then
+                If topChoice(n, i).Equals(1) Then
                     Bonds(i, n) = 1
                 End If
-                If abcd(i, n).Equals(1) Then
+                If topChoice(i, n).Equals(1) Then
                     Bonds(i, n) = 1
                 End If
             Next
         Next
 
         For i = 0 To c
-            y12(i) = Sum(GetRow(Bonds, i))
+            links(i) = Sum(GetRow(Bonds, i))
         Next
 
         For i = 0 To c
-            Networks(i, 1) = y12(i)
-            Networks(i, 2) = y1(i)
-            Networks(i, 3) = l3(i)
-            Networks(i, 4) = y2(i)
-            Networks(i, 5) = y4(i)
+            Networks(i, 1) = links(i)
+            Networks(i, 2) = networkCohesion(i)
+            Networks(i, 3) = networkPermeability(i)
+            Networks(i, 4) = individualCohesion(i)
+            Networks(i, 5) = individualPermeability(i)
             Networks(i, 6) = data(i, 0)
             Networks(i, 7) = data(i, 1)
             Networks(i, 8) = data(i, 2)
@@ -322,7 +322,7 @@ Module Network
         If Debug Then
             rDebug.WriteLine("Checkpoint 22 (Network) ==========================")
             rDebug.WriteArray("Bonds", Bonds, Nothing, Nothing, Double.MinValue, "None")
-            rDebug.WriteArray("links", y12, Nothing, Nothing)
+            rDebug.WriteArray("links", links, Nothing, Nothing)
             rDebug.WriteArray("Networks", Networks, Nothing, Nothing, Double.MinValue, "None")
             rDebug.WriteArray("newnet", newnet, Nothing, Nothing, Double.MinValue, "None")
             rDebug.WriteArray("newnetSorted", newnetSorted, Nothing, Nothing, Double.MinValue, "None")
