@@ -112,33 +112,29 @@ Public Class frmAdminGroups
         End If
     End Sub
     Private Sub dgGrid_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgGrid.CellValueChanged
-        Dim columnName As String = dgGrid.Columns(e.ColumnIndex).HeaderText
         Dim row As Integer = e.RowIndex
         ' Header cells report row -1 and have no group behind them.
         If row < 0 Then Exit Sub
         If gridLockedForUpdate Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
-        Dim t As DataGridViewRow = dgGrid.Rows(row)
         Dim g As Group = New Group
         ' The whole row is sent, not just the edited cell.
-        g.ID = Integer.Parse(CType(dgGrid.Rows(row).Cells("ID").Value.ToString, String))
+        g.ID = Integer.Parse(dgGrid.Rows(row).Cells("ID").Value.ToString)
         g.SecurityCode = Convert.ToString(dgGrid.Rows(row).Cells("SecurityCode").Value)
-        Dim v As String = CType(dgGrid.Rows(row).Cells("Access").Value.ToString, String)
+        Dim v As String = dgGrid.Rows(row).Cells("Access").Value.ToString
         g.AccessLevel = DirectCast(System.Enum.Parse(GetType(Helper.EnumAccessLevel), v), Integer)
         g.DateExpire = dgGrid.Rows(row).Cells("DateExpire").Value.ToString
-        v = CType(dgGrid.Rows(row).Cells("Status").Value.ToString, String)
+        v = dgGrid.Rows(row).Cells("Status").Value.ToString
         g.Status = DirectCast(System.Enum.Parse(GetType(Helper.EnumStatus), v), Integer)
-        v = CType(dgGrid.Rows(row).Cells("MaxUsers").Value.ToString, String)
-        g.MaxUsers = Integer.Parse(CType(dgGrid.Rows(row).Cells("MaxUsers").Value.ToString, String))
-        Dim uid As Integer = Integer.Parse(CType(dgGrid.Rows(row).Cells("PrimaryUserID").Value.ToString, String))
+        g.MaxUsers = Integer.Parse(dgGrid.Rows(row).Cells("MaxUsers").Value.ToString)
+        Dim uid As Integer = Integer.Parse(dgGrid.Rows(row).Cells("PrimaryUserID").Value.ToString)
         Dim req As New Web.LanveRelRequestUpdateGroupShort(Web.EnumWebRequestAction.UPDATE_GROUP_SHORT.ToString, g, uid)
         Dim resp As New Web.LanveRelResponseUpdateGroupShort
         With resp
             Web.SendRequest(req, resp)
             resp.Result.displayMessage()
             If resp.Result.Status Then
-                Dim newMessage = "DB successfully updated."
-                resp.Result.Message = newMessage
+                resp.Result.Message = "DB successfully updated."
             Else
                 resp.Result.Message = "DB update failed - please report to application support." & vbCrLf & resp.Result.Message
                 Beep()

@@ -23,8 +23,8 @@ Public Class frmAdminReporting
         CenterToParent()
         ' Items follow the enum's declared order, so index 0 selects ActiveGroupsRunStatistics and
         ' Refresh always has a report name.
-        Dim PeriodArry As Array = System.Enum.GetValues(GetType(Period))
-        For Each rPeriod As Period In PeriodArry
+        Dim periods As Array = System.Enum.GetValues(GetType(Period))
+        For Each rPeriod As Period In periods
             Me.cbReportType.Items.Add(rPeriod.ToString)
         Next
         Me.cbReportType.SelectedIndex = 0

@@ -125,9 +125,6 @@ Public Class frmAdminUsers
     End Sub
 
     Private Sub dgGrid_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgGrid.CellValueChanged
-        Dim headText As String = dgGrid.Columns(e.ColumnIndex).HeaderText
-        Dim errText As String = ""
-
         Dim rowIndex As Integer = e.RowIndex
         If rowIndex >= 0 Then
 
@@ -136,9 +133,7 @@ Public Class frmAdminUsers
                 Exit Sub
             End If
 
-            Dim row As DataGridViewRow = dgGrid.Rows(rowIndex)
             Dim currValue As String
-            Dim originalValue As String
 
             Me.Cursor = Cursors.WaitCursor
 
@@ -167,24 +162,23 @@ Public Class frmAdminUsers
             uModel.Password = currValue
             gModel.ID = Integer.Parse(dgGrid.Rows(rowIndex).Cells("GroupID").Value.ToString())
 
-            Dim db2Req As New LanveRelRequestUpdateUserShort(EnumWebRequestAction.UPDATE_USER_SHORT.ToString(), gModel, uModel)
-            Dim resp1 As New LanveRelResponseUpdateUserShort
-            SendRequest(db2Req, resp1)
+            Dim req As New LanveRelRequestUpdateUserShort(EnumWebRequestAction.UPDATE_USER_SHORT.ToString(), gModel, uModel)
+            Dim resp As New LanveRelResponseUpdateUserShort
+            SendRequest(req, resp)
 
             ' always display response message
-            resp1.Result.displayMessage()
+            resp.Result.displayMessage()
 
-            If resp1.Result.Status Then
-                Dim message As String = "DB successfully updated."
-                resp1.Result.Message = message
+            If resp.Result.Status Then
+                resp.Result.Message = "DB successfully updated."
 
             Else
-                resp1.Result.Message = "DB update failed - please report to application support." & vbNewLine & resp1.Result.Message
+                resp.Result.Message = "DB update failed - please report to application support." & vbNewLine & resp.Result.Message
                 Beep()
             End If
 
             'always display response message (could have been modified)
-            resp1.Result.displayMessage()
+            resp.Result.displayMessage()
             Me.Cursor = Cursors.Default
 
         End If
