@@ -98,7 +98,7 @@ Public Class Helper
 
     Public Shared Function validateEmail(ByVal s As String) As Boolean
         Try
-            Dim adress As New MailAddress(s)
+            Dim address As New MailAddress(s)
         Catch
             Return False
         End Try

@@ -73,7 +73,7 @@ Public Class frmRegistration
             lblAccessLevel.Visible = False
             lblInstitution.Visible = False
             lblCourse.Visible = False
-        ElseIf registrationType <> 0 AndAlso registrationType = Helper.EnumRegistrationType.PROFESSIONAL Then
+        ElseIf registrationType = Helper.EnumRegistrationType.PROFESSIONAL Then
             txtInstitution.Visible = False
             txtCourse.Visible = False
             txtSecurityCode.Visible = False
