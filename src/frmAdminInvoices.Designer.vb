@@ -26,7 +26,7 @@ Partial Class frmAdminInvoices
         Me.dgGrid = New System.Windows.Forms.DataGridView()
         Me.btnExport2Excel = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
-        Me.SplitContainerAdminGroups = New System.Windows.Forms.SplitContainer()
+        Me.SplitContainerAdminInvoices = New System.Windows.Forms.SplitContainer()
         Me.gbSearchCriteria = New System.Windows.Forms.GroupBox()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.txtToDate = New System.Windows.Forms.TextBox()
@@ -51,10 +51,10 @@ Partial Class frmAdminInvoices
         Me.GatewayReferenceNumber = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.PaymentConfirmationInfo = New System.Windows.Forms.DataGridViewTextBoxColumn()
         CType(Me.dgGrid, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.SplitContainerAdminGroups, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SplitContainerAdminGroups.Panel1.SuspendLayout()
-        Me.SplitContainerAdminGroups.Panel2.SuspendLayout()
-        Me.SplitContainerAdminGroups.SuspendLayout()
+        CType(Me.SplitContainerAdminInvoices, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SplitContainerAdminInvoices.Panel1.SuspendLayout()
+        Me.SplitContainerAdminInvoices.Panel2.SuspendLayout()
+        Me.SplitContainerAdminInvoices.SuspendLayout()
         Me.gbSearchCriteria.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -96,26 +96,26 @@ Partial Class frmAdminInvoices
         Me.btnCancel.Text = "Exit"
         Me.btnCancel.UseVisualStyleBackColor = True
         '
-        'SplitContainerAdminGroups
+        'SplitContainerAdminInvoices
         '
-        Me.SplitContainerAdminGroups.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.SplitContainerAdminGroups.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
-        Me.SplitContainerAdminGroups.Location = New System.Drawing.Point(0, 0)
-        Me.SplitContainerAdminGroups.Name = "SplitContainerAdminGroups"
-        Me.SplitContainerAdminGroups.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SplitContainerAdminInvoices.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SplitContainerAdminInvoices.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
+        Me.SplitContainerAdminInvoices.Location = New System.Drawing.Point(0, 0)
+        Me.SplitContainerAdminInvoices.Name = "SplitContainerAdminInvoices"
+        Me.SplitContainerAdminInvoices.Orientation = System.Windows.Forms.Orientation.Horizontal
         '
-        'SplitContainerAdminGroups.Panel1
+        'SplitContainerAdminInvoices.Panel1
         '
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.btnExport2Excel)
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.btnCancel)
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.gbSearchCriteria)
+        Me.SplitContainerAdminInvoices.Panel1.Controls.Add(Me.btnExport2Excel)
+        Me.SplitContainerAdminInvoices.Panel1.Controls.Add(Me.btnCancel)
+        Me.SplitContainerAdminInvoices.Panel1.Controls.Add(Me.gbSearchCriteria)
         '
-        'SplitContainerAdminGroups.Panel2
+        'SplitContainerAdminInvoices.Panel2
         '
-        Me.SplitContainerAdminGroups.Panel2.Controls.Add(Me.dgGrid)
-        Me.SplitContainerAdminGroups.Size = New System.Drawing.Size(1057, 561)
-        Me.SplitContainerAdminGroups.SplitterDistance = 97
-        Me.SplitContainerAdminGroups.TabIndex = 2
+        Me.SplitContainerAdminInvoices.Panel2.Controls.Add(Me.dgGrid)
+        Me.SplitContainerAdminInvoices.Size = New System.Drawing.Size(1057, 561)
+        Me.SplitContainerAdminInvoices.SplitterDistance = 97
+        Me.SplitContainerAdminInvoices.TabIndex = 2
         '
         'gbSearchCriteria
         '
@@ -308,14 +308,14 @@ Partial Class frmAdminInvoices
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1057, 561)
-        Me.Controls.Add(Me.SplitContainerAdminGroups)
+        Me.Controls.Add(Me.SplitContainerAdminInvoices)
         Me.Name = "frmAdminInvoices"
         Me.Text = "Predictioneer's Game Invoice Administration"
         CType(Me.dgGrid, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.SplitContainerAdminGroups.Panel1.ResumeLayout(False)
-        Me.SplitContainerAdminGroups.Panel2.ResumeLayout(False)
-        CType(Me.SplitContainerAdminGroups, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.SplitContainerAdminGroups.ResumeLayout(False)
+        Me.SplitContainerAdminInvoices.Panel1.ResumeLayout(False)
+        Me.SplitContainerAdminInvoices.Panel2.ResumeLayout(False)
+        CType(Me.SplitContainerAdminInvoices, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.SplitContainerAdminInvoices.ResumeLayout(False)
         Me.gbSearchCriteria.ResumeLayout(False)
         Me.gbSearchCriteria.PerformLayout()
         Me.ResumeLayout(False)
@@ -324,7 +324,7 @@ Partial Class frmAdminInvoices
     Friend WithEvents dgGrid As System.Windows.Forms.DataGridView
     Friend WithEvents btnExport2Excel As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
-    Friend WithEvents SplitContainerAdminGroups As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainerAdminInvoices As System.Windows.Forms.SplitContainer
     Friend WithEvents gbSearchCriteria As System.Windows.Forms.GroupBox
     Friend WithEvents btnRefresh As System.Windows.Forms.Button
     Friend WithEvents txtEmail As System.Windows.Forms.TextBox

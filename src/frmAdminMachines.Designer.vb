@@ -28,7 +28,7 @@ Partial Class frmAdminMachines
         Me.gbSearchCriteria = New System.Windows.Forms.GroupBox()
         Me.cbGroupCourseStatus = New System.Windows.Forms.ComboBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.SplitContainerAdminGroups = New System.Windows.Forms.SplitContainer()
+        Me.SplitContainerAdminMachines = New System.Windows.Forms.SplitContainer()
         Me.btnExport2Excel = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.dgGrid = New System.Windows.Forms.DataGridView()
@@ -41,10 +41,10 @@ Partial Class frmAdminMachines
         Me.LicenseKey = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DateCreated = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.gbSearchCriteria.SuspendLayout()
-        CType(Me.SplitContainerAdminGroups, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SplitContainerAdminGroups.Panel1.SuspendLayout()
-        Me.SplitContainerAdminGroups.Panel2.SuspendLayout()
-        Me.SplitContainerAdminGroups.SuspendLayout()
+        CType(Me.SplitContainerAdminMachines, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SplitContainerAdminMachines.Panel1.SuspendLayout()
+        Me.SplitContainerAdminMachines.Panel2.SuspendLayout()
+        Me.SplitContainerAdminMachines.SuspendLayout()
         CType(Me.dgGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -105,26 +105,26 @@ Partial Class frmAdminMachines
         Me.Label1.TabIndex = 5
         Me.Label1.Text = "Group / Course Status"
         '
-        'SplitContainerAdminGroups
+        'SplitContainerAdminMachines
         '
-        Me.SplitContainerAdminGroups.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.SplitContainerAdminGroups.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
-        Me.SplitContainerAdminGroups.Location = New System.Drawing.Point(0, 0)
-        Me.SplitContainerAdminGroups.Name = "SplitContainerAdminGroups"
-        Me.SplitContainerAdminGroups.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SplitContainerAdminMachines.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SplitContainerAdminMachines.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
+        Me.SplitContainerAdminMachines.Location = New System.Drawing.Point(0, 0)
+        Me.SplitContainerAdminMachines.Name = "SplitContainerAdminMachines"
+        Me.SplitContainerAdminMachines.Orientation = System.Windows.Forms.Orientation.Horizontal
         '
-        'SplitContainerAdminGroups.Panel1
+        'SplitContainerAdminMachines.Panel1
         '
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.btnExport2Excel)
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.btnCancel)
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.gbSearchCriteria)
+        Me.SplitContainerAdminMachines.Panel1.Controls.Add(Me.btnExport2Excel)
+        Me.SplitContainerAdminMachines.Panel1.Controls.Add(Me.btnCancel)
+        Me.SplitContainerAdminMachines.Panel1.Controls.Add(Me.gbSearchCriteria)
         '
-        'SplitContainerAdminGroups.Panel2
+        'SplitContainerAdminMachines.Panel2
         '
-        Me.SplitContainerAdminGroups.Panel2.Controls.Add(Me.dgGrid)
-        Me.SplitContainerAdminGroups.Size = New System.Drawing.Size(997, 475)
-        Me.SplitContainerAdminGroups.SplitterDistance = 71
-        Me.SplitContainerAdminGroups.TabIndex = 1
+        Me.SplitContainerAdminMachines.Panel2.Controls.Add(Me.dgGrid)
+        Me.SplitContainerAdminMachines.Size = New System.Drawing.Size(997, 475)
+        Me.SplitContainerAdminMachines.SplitterDistance = 71
+        Me.SplitContainerAdminMachines.TabIndex = 1
         '
         'btnExport2Excel
         '
@@ -217,15 +217,15 @@ Partial Class frmAdminMachines
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(997, 475)
-        Me.Controls.Add(Me.SplitContainerAdminGroups)
+        Me.Controls.Add(Me.SplitContainerAdminMachines)
         Me.Name = "frmAdminMachines"
         Me.Text = "Predictioneer's Game Machine Administration"
         Me.gbSearchCriteria.ResumeLayout(False)
         Me.gbSearchCriteria.PerformLayout()
-        Me.SplitContainerAdminGroups.Panel1.ResumeLayout(False)
-        Me.SplitContainerAdminGroups.Panel2.ResumeLayout(False)
-        CType(Me.SplitContainerAdminGroups, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.SplitContainerAdminGroups.ResumeLayout(False)
+        Me.SplitContainerAdminMachines.Panel1.ResumeLayout(False)
+        Me.SplitContainerAdminMachines.Panel2.ResumeLayout(False)
+        CType(Me.SplitContainerAdminMachines, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.SplitContainerAdminMachines.ResumeLayout(False)
         CType(Me.dgGrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
@@ -235,7 +235,7 @@ Partial Class frmAdminMachines
     Friend WithEvents txtEmail As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents gbSearchCriteria As System.Windows.Forms.GroupBox
-    Friend WithEvents SplitContainerAdminGroups As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainerAdminMachines As System.Windows.Forms.SplitContainer
     Friend WithEvents dgGrid As System.Windows.Forms.DataGridView
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents btnExport2Excel As System.Windows.Forms.Button

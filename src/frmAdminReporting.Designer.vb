@@ -26,15 +26,15 @@ Partial Class frmAdminReporting
         Me.cbReportType = New System.Windows.Forms.ComboBox()
         Me.btnRefresh = New System.Windows.Forms.Button()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.SplitContainerAdminGroups = New System.Windows.Forms.SplitContainer()
+        Me.SplitContainerAdminReporting = New System.Windows.Forms.SplitContainer()
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.RichTextBox = New System.Windows.Forms.RichTextBox()
         Me.btnEmailToMe = New System.Windows.Forms.Button()
         Me.gbSearchCriteria.SuspendLayout()
-        CType(Me.SplitContainerAdminGroups, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SplitContainerAdminGroups.Panel1.SuspendLayout()
-        Me.SplitContainerAdminGroups.Panel2.SuspendLayout()
-        Me.SplitContainerAdminGroups.SuspendLayout()
+        CType(Me.SplitContainerAdminReporting, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SplitContainerAdminReporting.Panel1.SuspendLayout()
+        Me.SplitContainerAdminReporting.Panel2.SuspendLayout()
+        Me.SplitContainerAdminReporting.SuspendLayout()
         Me.SuspendLayout()
         '
         'gbSearchCriteria
@@ -75,26 +75,26 @@ Partial Class frmAdminReporting
         Me.Label2.TabIndex = 2
         Me.Label2.Text = "Report type"
         '
-        'SplitContainerAdminGroups
+        'SplitContainerAdminReporting
         '
-        Me.SplitContainerAdminGroups.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.SplitContainerAdminGroups.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
-        Me.SplitContainerAdminGroups.Location = New System.Drawing.Point(0, 0)
-        Me.SplitContainerAdminGroups.Name = "SplitContainerAdminGroups"
-        Me.SplitContainerAdminGroups.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SplitContainerAdminReporting.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SplitContainerAdminReporting.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
+        Me.SplitContainerAdminReporting.Location = New System.Drawing.Point(0, 0)
+        Me.SplitContainerAdminReporting.Name = "SplitContainerAdminReporting"
+        Me.SplitContainerAdminReporting.Orientation = System.Windows.Forms.Orientation.Horizontal
         '
-        'SplitContainerAdminGroups.Panel1
+        'SplitContainerAdminReporting.Panel1
         '
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.btnEmailToMe)
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.btnCancel)
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.gbSearchCriteria)
+        Me.SplitContainerAdminReporting.Panel1.Controls.Add(Me.btnEmailToMe)
+        Me.SplitContainerAdminReporting.Panel1.Controls.Add(Me.btnCancel)
+        Me.SplitContainerAdminReporting.Panel1.Controls.Add(Me.gbSearchCriteria)
         '
-        'SplitContainerAdminGroups.Panel2
+        'SplitContainerAdminReporting.Panel2
         '
-        Me.SplitContainerAdminGroups.Panel2.Controls.Add(Me.RichTextBox)
-        Me.SplitContainerAdminGroups.Size = New System.Drawing.Size(756, 484)
-        Me.SplitContainerAdminGroups.SplitterDistance = 72
-        Me.SplitContainerAdminGroups.TabIndex = 2
+        Me.SplitContainerAdminReporting.Panel2.Controls.Add(Me.RichTextBox)
+        Me.SplitContainerAdminReporting.Size = New System.Drawing.Size(756, 484)
+        Me.SplitContainerAdminReporting.SplitterDistance = 72
+        Me.SplitContainerAdminReporting.TabIndex = 2
         '
         'btnCancel
         '
@@ -130,22 +130,22 @@ Partial Class frmAdminReporting
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(756, 484)
-        Me.Controls.Add(Me.SplitContainerAdminGroups)
+        Me.Controls.Add(Me.SplitContainerAdminReporting)
         Me.Name = "frmAdminReporting"
         Me.Text = "Predictioneer's Game  Report Administration"
         Me.gbSearchCriteria.ResumeLayout(False)
         Me.gbSearchCriteria.PerformLayout()
-        Me.SplitContainerAdminGroups.Panel1.ResumeLayout(False)
-        Me.SplitContainerAdminGroups.Panel2.ResumeLayout(False)
-        CType(Me.SplitContainerAdminGroups, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.SplitContainerAdminGroups.ResumeLayout(False)
+        Me.SplitContainerAdminReporting.Panel1.ResumeLayout(False)
+        Me.SplitContainerAdminReporting.Panel2.ResumeLayout(False)
+        CType(Me.SplitContainerAdminReporting, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.SplitContainerAdminReporting.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
     Friend WithEvents gbSearchCriteria As System.Windows.Forms.GroupBox
     Friend WithEvents btnRefresh As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents SplitContainerAdminGroups As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainerAdminReporting As System.Windows.Forms.SplitContainer
     Friend WithEvents RichTextBox As System.Windows.Forms.RichTextBox
     Friend WithEvents cbReportType As System.Windows.Forms.ComboBox
     Friend WithEvents btnCancel As System.Windows.Forms.Button

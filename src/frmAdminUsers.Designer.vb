@@ -36,7 +36,7 @@ Partial Class frmAdminUsers
         Me.gbSearchCriteria = New System.Windows.Forms.GroupBox()
         Me.cbPrimaryUserFlag = New System.Windows.Forms.ComboBox()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.SplitContainerAdminGroups = New System.Windows.Forms.SplitContainer()
+        Me.SplitContainerAdminUsers = New System.Windows.Forms.SplitContainer()
         Me.btnExport2Excel = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.dgGrid = New System.Windows.Forms.DataGridView()
@@ -56,10 +56,10 @@ Partial Class frmAdminUsers
         Me.MachineCount = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DateCreated = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.gbSearchCriteria.SuspendLayout()
-        CType(Me.SplitContainerAdminGroups, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SplitContainerAdminGroups.Panel1.SuspendLayout()
-        Me.SplitContainerAdminGroups.Panel2.SuspendLayout()
-        Me.SplitContainerAdminGroups.SuspendLayout()
+        CType(Me.SplitContainerAdminUsers, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SplitContainerAdminUsers.Panel1.SuspendLayout()
+        Me.SplitContainerAdminUsers.Panel2.SuspendLayout()
+        Me.SplitContainerAdminUsers.SuspendLayout()
         CType(Me.dgGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -140,26 +140,26 @@ Partial Class frmAdminUsers
         Me.Label3.TabIndex = 5
         Me.Label3.Text = "Registration Type"
         '
-        'SplitContainerAdminGroups
+        'SplitContainerAdminUsers
         '
-        Me.SplitContainerAdminGroups.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.SplitContainerAdminGroups.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
-        Me.SplitContainerAdminGroups.Location = New System.Drawing.Point(0, 0)
-        Me.SplitContainerAdminGroups.Name = "SplitContainerAdminGroups"
-        Me.SplitContainerAdminGroups.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SplitContainerAdminUsers.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SplitContainerAdminUsers.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
+        Me.SplitContainerAdminUsers.Location = New System.Drawing.Point(0, 0)
+        Me.SplitContainerAdminUsers.Name = "SplitContainerAdminUsers"
+        Me.SplitContainerAdminUsers.Orientation = System.Windows.Forms.Orientation.Horizontal
         '
-        'SplitContainerAdminGroups.Panel1
+        'SplitContainerAdminUsers.Panel1
         '
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.btnExport2Excel)
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.btnCancel)
-        Me.SplitContainerAdminGroups.Panel1.Controls.Add(Me.gbSearchCriteria)
+        Me.SplitContainerAdminUsers.Panel1.Controls.Add(Me.btnExport2Excel)
+        Me.SplitContainerAdminUsers.Panel1.Controls.Add(Me.btnCancel)
+        Me.SplitContainerAdminUsers.Panel1.Controls.Add(Me.gbSearchCriteria)
         '
-        'SplitContainerAdminGroups.Panel2
+        'SplitContainerAdminUsers.Panel2
         '
-        Me.SplitContainerAdminGroups.Panel2.Controls.Add(Me.dgGrid)
-        Me.SplitContainerAdminGroups.Size = New System.Drawing.Size(956, 561)
-        Me.SplitContainerAdminGroups.SplitterDistance = 84
-        Me.SplitContainerAdminGroups.TabIndex = 1
+        Me.SplitContainerAdminUsers.Panel2.Controls.Add(Me.dgGrid)
+        Me.SplitContainerAdminUsers.Size = New System.Drawing.Size(956, 561)
+        Me.SplitContainerAdminUsers.SplitterDistance = 84
+        Me.SplitContainerAdminUsers.TabIndex = 1
         '
         'btnExport2Excel
         '
@@ -308,15 +308,15 @@ Partial Class frmAdminUsers
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(956, 561)
-        Me.Controls.Add(Me.SplitContainerAdminGroups)
+        Me.Controls.Add(Me.SplitContainerAdminUsers)
         Me.Name = "frmAdminUsers"
         Me.Text = "Predictioneer's Game  User Administration"
         Me.gbSearchCriteria.ResumeLayout(False)
         Me.gbSearchCriteria.PerformLayout()
-        Me.SplitContainerAdminGroups.Panel1.ResumeLayout(False)
-        Me.SplitContainerAdminGroups.Panel2.ResumeLayout(False)
-        CType(Me.SplitContainerAdminGroups, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.SplitContainerAdminGroups.ResumeLayout(False)
+        Me.SplitContainerAdminUsers.Panel1.ResumeLayout(False)
+        Me.SplitContainerAdminUsers.Panel2.ResumeLayout(False)
+        CType(Me.SplitContainerAdminUsers, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.SplitContainerAdminUsers.ResumeLayout(False)
         CType(Me.dgGrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
@@ -327,7 +327,7 @@ Partial Class frmAdminUsers
     Friend WithEvents cbStatus As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents gbSearchCriteria As System.Windows.Forms.GroupBox
-    Friend WithEvents SplitContainerAdminGroups As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainerAdminUsers As System.Windows.Forms.SplitContainer
     Friend WithEvents dgGrid As System.Windows.Forms.DataGridView
     Friend WithEvents cbPrimaryUserFlag As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
